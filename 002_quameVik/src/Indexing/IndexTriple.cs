@@ -1,0 +1,13 @@
+namespace Indexing;
+
+/// <summary>
+/// Holder of three integers, each zero until set.
+/// </summary>
+internal class IndexTriple
+{
+	public int First;
+
+	public int Second;
+
+	public int Third;
+}

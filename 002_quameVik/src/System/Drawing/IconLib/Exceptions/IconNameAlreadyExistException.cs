@@ -1,0 +1,13 @@
+using System;
+using Authorship;
+
+namespace System.Drawing.IconLib.Exceptions
+{
+    /// <summary>
+    /// Raised when an icon is added under a name that is already taken.
+    /// </summary>
+    [Credit("Doe, Jane")]
+    public class IconNameAlreadyExistException : System.Exception
+    {
+    }
+}

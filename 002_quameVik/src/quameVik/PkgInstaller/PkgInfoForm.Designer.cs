@@ -1,0 +1,396 @@
+using System;
+using System.Collections;
+using System.Runtime.CompilerServices;
+using System.Threading;
+using System.Windows.Forms;
+using global::Microsoft.VisualBasic.CompilerServices;
+using quameVik.Components;
+using quameVik.CoreFoundation;
+using quameVik.Device;
+
+namespace quameVik.PkgInstaller
+{
+	public partial class PkgInfoForm : global::quameVik.Components.tbBaseGuiForm
+	{
+		private void RunInstallQueue()
+		{
+			DataGridViewRow dataGridViewRow = null;
+			IEnumerator enumerator = null;
+			isFinished = false;
+			SetDeviceButtonsEnabled(false);
+			try
+			{
+				while (pendingDevices.Count > 0)
+				{
+					iPhoneDevice device = pendingDevices.Dequeue();
+					currentDevice = device;
+					if (device != null && device.IsConnected)
+					{
+						ok(device);
+						SetRowsWaitingForInstall();
+						oj(device, false);
+						bool flag = true;
+						try
+						{
+							enumerator = packageGrid.Rows.GetEnumerator();
+							while (enumerator.MoveNext())
+							{
+								dataGridViewRow = (DataGridViewRow)enumerator.Current;
+								flag = InstallPackageRow(dataGridViewRow, device);
+							}
+						}
+						finally
+						{
+							if (enumerator is IDisposable)
+							{
+								(enumerator as IDisposable).Dispose();
+							}
+						}
+						if (flag)
+						{
+							installedIdentifiers.Add(device.Identifier);
+						}
+						oj(device, true);
+					}
+				}
+			}
+			catch (Exception ex)
+			{
+				ProjectData.SetProjectError(ex);
+				ClearPendingError();
+			}
+			finally
+			{
+				SetDeviceButtonsEnabled(true);
+			}
+			isFinished = true;
+			currentRowIndex = -1;
+			My4ujXc6bofRH2tMt6E(this);
+		}
+
+		private void EnsureWorkerRunning()
+		{
+			if (!isFinished)
+			{
+				return;
+			}
+			DataGridViewRow dataGridViewRow = packageGrid.Rows[checked(packageGrid.Rows.Count - 1)];
+			pendingRows.Enqueue(dataGridViewRow);
+			if (workerThread2 == null || (workerThread2.ThreadState & ThreadState.Stopped) == ThreadState.Stopped)
+			{
+				workerThread2 = new Thread(new ThreadStart(InstallPendingRows));
+				Thread thread = workerThread2;
+				thread.IsBackground = true;
+				thread.Start();
+			}
+		}
+
+		private void InstallPendingRows()
+		{
+			SetDeviceButtonsEnabled(false);
+			try
+			{
+				iPhoneDevice device = currentDevice;
+				if (device != null && device.IsConnected)
+				{
+					ok(device);
+					oj(device, false);
+					bool flag = true;
+					while (pendingRows.Count > 0)
+					{
+						DataGridViewRow dataGridViewRow = pendingRows.Dequeue();
+						flag = InstallPackageRow(dataGridViewRow, device);
+					}
+					if (flag)
+					{
+						installedIdentifiers.Add(device.Identifier);
+					}
+					oj(device, true);
+				}
+			}
+			catch (Exception ex)
+			{
+				ProjectData.SetProjectError(ex);
+				ProjectData.ClearProjectError();
+			}
+			finally
+			{
+				SetDeviceButtonsEnabled(true);
+			}
+			currentRowIndex = -1;
+			RefreshDeviceButtons();
+		}
+
+		private bool InstallPackageRow(DataGridViewRow row, iPhoneDevice device)
+		{
+			bool result = true;
+			currentRowIndex = row.Index;
+			if (row.Tag == null)
+			{
+				currentRow = null;
+				return result;
+			}
+			currentRow = (tbDataGridViewRow)(object)row;
+			PackageInfo packageInfo = (PackageInfo)row.Tag;
+			if (packageInfo.PackagePath.Length <= 0)
+			{
+				currentRow = null;
+				return result;
+			}
+			string text = "";
+			if (((string)I3YgTlcsKvWokCRyaSi(packageInfo)).Length > 0)
+			{
+				if (eqj3P5cfLCpEr2GJDeM(this, GetUiDeviceFamily(packageInfo), device))
+				{
+					if (Conversions.ToBoolean(Operators.NotObject(Yp80pbkAk((string)GqFgCncqFgNxjo8xEdS(packageInfo), device))))
+					{
+						text = string.Format(Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(40906)), GqFgCncqFgNxjo8xEdS(packageInfo));
+					}
+				}
+				else
+				{
+					text = (string)FormatString(GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(40826)), GetDeviceFamilyText(packageInfo.UIDeviceFamily));
+				}
+			}
+			tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(40990)];
+			if (text.Length > 0)
+			{
+				if (progressCell.tbIsWaiting)
+				{
+					progressCell.tbIsWaiting = false;
+				}
+				progressCell.tbInstallFailedText = text;
+				ERgf5Qce6cHT8IqMr4c(progressCell, text);
+				row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41030)].Value = qu();
+				((Label)e4iQy9ieScj7vP54ihu(this)).Text = text;
+				moPwqvcMCIFFtxThwdN(e4iQy9ieScj7vP54ihu(this));
+				SetLabelText(cZKnMlic3ovoAKjaMHE(this), "");
+				isInstalling = false;
+				currentRow = null;
+				return false;
+			}
+			Tf2hpKQ3S(device, packageInfo);
+			ERgf5Qce6cHT8IqMr4c(progressCell, "");
+			if (!r2V2a4cb6OakNNZgDqC(device, qv(packageInfo), new InstallApplicationEventHandler(OnInstallApplicationProgress), new DataTransferEventHandler(OnDataTransferProgress), null, null, SBI0MFc4M6mSTVDPLD9(packageInfo) != CrakedInfo.Craked))
+			{
+				result = false;
+			}
+			currentRow = null;
+			return result;
+		}
+
+		private void OnInstallApplicationProgress(object sender, InstallApplicationEventArgs e)
+		{
+			if (IsDisposed)
+			{
+				return;
+			}
+			if (InvokeRequired)
+			{
+				Invoke(new InstallProgressDelegate(OnInstallApplicationProgress), new object[] { RuntimeHelpers.GetObjectValue(sender), e });
+				return;
+			}
+			DataGridViewRow dataGridViewRow = packageGrid.Rows[currentRowIndex];
+			currentRow = (tbDataGridViewRow)(object)dataGridViewRow;
+			if (dataGridViewRow == null)
+			{
+				return;
+			}
+			switch (e.InstallProgress)
+			{
+			case InstallProgress.CheckCPUArchitecture:
+				SetRowState(RowStage.cancelDownloading, null, dataGridViewRow, "");
+				lblInstallMessageRight.Text = Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41048));
+				qw(pbProgress);
+				break;
+			case InstallProgress.CopyApp:
+				SetRowState(RowStage.Install, null, dataGridViewRow, "");
+				((Label)cZKnMlic3ovoAKjaMHE(this)).Text = (string)GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(41100));
+				((Control)GetProgressBar(this)).SendToBack();
+				break;
+			case InstallProgress.VerifyApp:
+				SetRowState(RowStage.CancelInstalling, null, dataGridViewRow, "");
+				SetLabelText(lblInstallMessageRight, Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41144)));
+				qx(pbProgress);
+				moPwqvcMCIFFtxThwdN(pbProgress);
+				break;
+			case InstallProgress.InstallSuccessed:
+				SetRowState(RowStage.InstallSuccess, null, dataGridViewRow, "");
+				dataGridViewRow.Cells[ResourceStrings.StringTable.fPWJxQAdM(41186)].Value = quameVik.PkgInstaller.My.Resources.Resources.PkgInstall_Successed;
+				SetLabelText(lblInstallMessageRight, Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41204)));
+				SetBarPlayValue(tsUYaui4PEV3g1bOsnR(this), 100);
+				pbProgress.SendToBack();
+				currentRow = null;
+				break;
+			case InstallProgress.InstallFailed:
+				{
+					isInstalling = false;
+					string text = (string)ConcatTwoStrings(Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41254)), Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41318)));
+					long errorCode = EmC3a4cotduJhSaG7l9(e);
+					switch (errorCode)
+					{
+					case -1061010L:
+						text = (string)ConcatTwoStrings(text, GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(41514)));
+						break;
+					case -1061003L:
+						text = (string)ConcatTwoStrings(text, GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(41570)));
+						break;
+					case -1061002L:
+						text = string.Concat(text, (string)GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(41466)));
+						break;
+					case -1061001L:
+						text = (string)ConcatTwoStrings(text, GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(41412)));
+						break;
+					case -1061000L:
+						text = (string)ConcatTwoStrings(text, Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41360)));
+						break;
+					default:
+						text = string.Concat(text, (string)SMPA6tcZ1BtElT5hOUG(e));
+						break;
+					}
+					SetRowState(RowStage.InstallFailed, null, dataGridViewRow, text);
+					dataGridViewRow.Cells[ResourceStrings.StringTable.fPWJxQAdM(41624)].Value = quameVik.PkgInstaller.My.Resources.Resources.PkgInstall_installError;
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)dataGridViewRow.Cells[ResourceStrings.StringTable.fPWJxQAdM(41642)];
+					progressCell.tbIsWaiting = false;
+					progressCell.tbInstallFailedText = text;
+					ERgf5Qce6cHT8IqMr4c(progressCell, text);
+					SetLabelText(lblInstallDeviceInfo1, text);
+					((Label)cZKnMlic3ovoAKjaMHE(this)).Text = "";
+					((PictureBox)rNiXXmilvoHcBUCwHDn(this)).Image = (global::System.Drawing.Image)quameVik.PkgInstaller.My.Resources.Resources.ipaInstall_installError_big;
+					qw(pbProgress);
+					currentRow = null;
+					break;
+				}
+			}
+		}
+
+		private void OnDataTransferProgress(DataTransferEventArgs e)
+		{
+			if (IsDisposed)
+			{
+				return;
+			}
+			if (InvokeRequired)
+			{
+				Invoke(new DataTransferDelegate(OnDataTransferProgress), new object[] { e });
+				return;
+			}
+			DataGridView grid = packageGrid;
+			if (grid == null)
+			{
+				return;
+			}
+			DataGridViewRow dataGridViewRow = grid.Rows[currentRowIndex];
+			if (dataGridViewRow == null)
+			{
+				return;
+			}
+			int percent = lastProgressPercent;
+			if (((string)ToLowerString(e.FileOnPC)).Contains(ResourceStrings.StringTable.fPWJxQAdM(41682)))
+			{
+				if (e.Success)
+				{
+					bytesTransferred = checked(bytesTransferred + 1);
+					if (totalFileCount == 0)
+					{
+						int position = global::Microsoft.VisualBasic.Strings.InStrRev(e.FileOnPC, ResourceStrings.StringTable.fPWJxQAdM(41696));
+						if (position > 0)
+						{
+							string folder = global::Microsoft.VisualBasic.Strings.Mid(e.FileOnPC, 1, checked(position + 3));
+							totalFileCount = global::Microsoft.VisualBasic.FileIO.FileSystem.GetFiles(folder, global::Microsoft.VisualBasic.FileIO.SearchOption.SearchAllSubDirectories).Count;
+						}
+					}
+					if (totalFileCount != 0)
+					{
+						percent = checked(bytesTransferred * 100) / totalFileCount;
+					}
+					else
+					{
+						percent = 0;
+					}
+				}
+			}
+			else if (e.FileSize != 0L)
+			{
+				percent = checked((int)(gc58ndcm0pMhVnunaCh(e) * 100L / AJlSJJc5xQSsm493Rve(e)));
+			}
+			else
+			{
+				percent = 0;
+			}
+			if (lastProgressPercent != percent)
+			{
+				SetRowProgress(dataGridViewRow, percent, "");
+				lastProgressPercent = percent;
+				SetBarPlayValue(tsUYaui4PEV3g1bOsnR(this), percent);
+			}
+			if (percent >= 100)
+			{
+				SetRowProgress(dataGridViewRow, -1, "");
+			}
+		}
+
+		private void SetRowState(RowStage stage, tbDataGridViewButtonCell buttonCell, DataGridViewRow row = null, string message = "")
+		{
+			switch (stage)
+			{
+			case RowStage.Downloading:
+				if (row == null)
+				{
+					return;
+				}
+				SetRowProgress(row, -2, (string)GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(41710)));
+				break;
+			case RowStage.cancelDownloading:
+				{
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41764)];
+					progressCell.tbIsWaiting = true;
+					break;
+				}
+			case RowStage.Install:
+				{
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41804)];
+					if (progressCell != null)
+					{
+						progressCell.tbIsWaiting = false;
+					}
+					break;
+				}
+			case RowStage.CancelInstalling:
+				{
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41844)];
+					progressCell.tbIsWaiting = true;
+					break;
+				}
+			case RowStage.InstallSuccess:
+				{
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41884)];
+					progressCell.tbIsWaiting = false;
+					break;
+				}
+			case RowStage.InstallFailed:
+				{
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41924)];
+					if (progressCell.tbIsWaiting)
+					{
+						progressCell.tbIsWaiting = false;
+					}
+					if (message.Length > 0)
+					{
+						progressCell.tbInstallFailedText = message;
+					}
+					break;
+				}
+			}
+		}
+
+		private void SetRowProgress(DataGridViewRow row, int value, string text = "")
+		{
+			tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41964)];
+			if (progressCell != null)
+			{
+				oqyakGVG7(progressCell, value, text);
+			}
+		}
+	}
+}
