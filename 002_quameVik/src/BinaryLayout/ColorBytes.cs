@@ -1,6 +1,5 @@
 using System.Runtime.CompilerServices;
 using System.Runtime.InteropServices;
-using FdDpILjqvKISVkrN3X4;
 
 namespace BinaryLayout;
 
@@ -8,7 +7,7 @@ namespace BinaryLayout;
 /// Pack = 1 keeps the four bytes contiguous in blue, green, red, alpha order.
 /// </summary>
 [StructLayout(LayoutKind.Sequential, Pack = 1)]
-[XeSnu6jbX7PDvMoJj6Z("Doe, Jane")]
+[Metadata.Credit("Doe, Jane")]
 internal struct ColorBytes
 {
 	public byte Blue;

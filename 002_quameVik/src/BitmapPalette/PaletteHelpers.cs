@@ -10,7 +10,7 @@ namespace BitmapPalette
 				System.Runtime.CompilerServices.MethodImplOptions.NoInlining)
 		]
 		public static bool MatchesColor(
-			PaletteModel.PaletteEntry entry,
+			BinaryLayout.ColorBytes entry,
 			System.Drawing.Color color)
 		{
 			// Only red, green and blue are compared; the color's alpha is ignored, so colors that
@@ -22,12 +22,12 @@ namespace BitmapPalette
 			System.Runtime.CompilerServices.MethodImpl(
 				System.Runtime.CompilerServices.MethodImplOptions.NoInlining)
 		]
-		public static PaletteModel.PaletteEntry[] CopyToFixedPalette(
-			PaletteModel.PaletteEntry[] entries)
+		public static BinaryLayout.ColorBytes[] CopyToFixedPalette(
+			BinaryLayout.ColorBytes[] entries)
 		{
 			// The result always has 256 slots, the size of an 8 bpp palette, whatever the input
 			// length.
-			PaletteModel.PaletteEntry[] result = new PaletteModel.PaletteEntry[256];
+			BinaryLayout.ColorBytes[] result = new BinaryLayout.ColorBytes[256];
 			// Entries past entries.Length stay default (all channels zero). More than 256 input
 			// entries throws IndexOutOfRangeException; null input throws NullReferenceException.
 			for (int index = 0; index < entries.Length; index = index + 1)
@@ -41,7 +41,7 @@ namespace BitmapPalette
 			System.Runtime.CompilerServices.MethodImpl(
 				System.Runtime.CompilerServices.MethodImplOptions.NoInlining)
 		]
-		public static PaletteModel.PaletteEntry[] ExtractPalette(
+		public static BinaryLayout.ColorBytes[] ExtractPalette(
 			System.Drawing.Bitmap bitmap)
 		{
 			int bitsPerPixel = GetBitsPerPixel(bitmap.PixelFormat);
@@ -52,7 +52,7 @@ namespace BitmapPalette
 				// gives 256. Formats above 8 bpp have no palette here, so count stays 0.
 				count = 1 << bitsPerPixel;
 			}
-			PaletteModel.PaletteEntry[] entries = new PaletteModel.PaletteEntry[count];
+			BinaryLayout.ColorBytes[] entries = new BinaryLayout.ColorBytes[count];
 			// Palette.Entries can hold more colors than the 1 << bpp slots, and non-indexed
 			// formats give count 0, so this loop can index past the end of entries and throw
 			// IndexOutOfRangeException.

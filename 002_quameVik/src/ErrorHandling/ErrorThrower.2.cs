@@ -4,23 +4,24 @@ using System.Data;
 using System.IO;
 using System.Runtime.CompilerServices;
 using ErrorMessages;
+using Interop.Errors;
 
 namespace ErrorHandling
 {
     /// <summary>
-    /// Maps each l.ErrorCode to a specific exception type whose text is a StringTable entry
+    /// Maps each ErrorCode to a specific exception type whose text is a StringTable entry
     /// followed by the caller's message. All public entry points funnel into RaiseError. The
-    /// ErrorThrower methods return normally only for code 0, or for a warning-only code when
+    /// ErrorThrower methods return normally only for code 0, or for a warning code when
     /// isWarning is false.
     /// </summary>
-    internal class ErrorThrower
+    internal partial class ErrorThrower
     {
         /// <summary>
         /// NoInlining keeps each entry point as its own stack frame, so the public method a caller
         /// used stays visible in the exception's stack trace.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
-        public static void ThrowError(l.ErrorCode code)
+        public static void ThrowError(ErrorCode code)
         {
             // The message is an empty string here, not null, so prefixed exceptions carry only the
             // table text.
@@ -28,15 +29,15 @@ namespace ErrorHandling
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        public static void ThrowErrorMessage(l.ErrorCode code, string message)
+        public static void ThrowErrorMessage(ErrorCode code, string message)
         {
-            // isWarning is false, so the warning-only codes -128, -127, -126 and -121 return
-            // without throwing through this method.
+            // isWarning is false, so the warning codes -128 to -121 return without throwing
+            // through this method.
             ThrowFromCode(code, message, false);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        private static void RaiseError(l.ErrorCode code, string message, bool isWarning)
+        private static void RaiseError(ErrorCode code, string message, bool isWarning)
         {
             // Every code, including unknown ones, returns here without throwing whenever
             // IsCheckEnabled reports false. It currently always reports true, so the switch is
@@ -47,11 +48,11 @@ namespace ErrorHandling
             }
 
             // The switch works on the underlying integer, so values that are not named members of
-            // l.ErrorCode still reach the final throw instead of being rejected by the enum.
+            // ErrorCode still reach the final throw instead of being rejected by the enum.
             switch ((int)code)
             {
-                // The negative codes are the warning range. -128 to -126 and -121 throw only when
-                // isWarning is true and are silently accepted otherwise.
+                // The negative codes are the warning range. Each throws only when isWarning is true
+                // and is silently accepted otherwise.
                 case -128:
                     if (isWarning)
                     {
@@ -70,16 +71,30 @@ namespace ErrorHandling
                         throw new WarningException((string)ConcatStrings(StringTable.tiUnfoZPe(43102), message));
                     }
                     return;
-                // Unlike the codes around them, -125 through -122 throw a WarningException even
-                // when isWarning is false, so ThrowError with these codes still throws.
                 case -125:
-                    throw new WarningException(string.Concat(StringTable.tiUnfoZPe(43220), message));
+                    if (isWarning)
+                    {
+                        throw new WarningException(string.Concat(StringTable.tiUnfoZPe(43220), message));
+                    }
+                    return;
                 case -124:
-                    throw new WarningException(string.Concat(StringTable.tiUnfoZPe(43474), message));
+                    if (isWarning)
+                    {
+                        throw new WarningException(string.Concat(StringTable.tiUnfoZPe(43474), message));
+                    }
+                    return;
                 case -123:
-                    throw new WarningException((string)ConcatStrings(StringTable.tiUnfoZPe(43642), message));
+                    if (isWarning)
+                    {
+                        throw new WarningException((string)ConcatStrings(StringTable.tiUnfoZPe(43642), message));
+                    }
+                    return;
                 case -122:
-                    throw new WarningException(string.Concat(StringTable.tiUnfoZPe(43828), message));
+                    if (isWarning)
+                    {
+                        throw new WarningException(string.Concat(StringTable.tiUnfoZPe(43828), message));
+                    }
+                    return;
                 case -121:
                     if (isWarning)
                     {
@@ -361,15 +376,15 @@ namespace ErrorHandling
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        public static void ThrowWarning(l.ErrorCode code)
+        public static void ThrowWarning(ErrorCode code)
         {
-            // This passes through ThrowFromCode with isWarning true. The four warning-only codes
-            // therefore throw a WarningException whose text is just the table entry.
+            // This passes through ThrowFromCode with isWarning true. The warning codes therefore
+            // throw a WarningException whose text is just the table entry.
             ThrowFromCode(code, string.Empty, true);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        public static void ThrowWarningMessage(l.ErrorCode code, string message)
+        public static void ThrowWarningMessage(ErrorCode code, string message)
         {
             // This calls RaiseError directly instead of going through ThrowFromCode. The outcome
             // is the same because ThrowFromCode only casts the message.
@@ -377,7 +392,7 @@ namespace ErrorHandling
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static void ThrowFromCode(l.ErrorCode code, object message, bool isWarning)
+        internal static void ThrowFromCode(ErrorCode code, object message, bool isWarning)
         {
             RaiseError(code, (string)message, isWarning);
         }

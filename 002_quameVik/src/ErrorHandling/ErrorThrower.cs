@@ -1,6 +1,6 @@
 namespace ErrorHandling
 {
-    using al;
+    using Interop.Errors;
     using System.Runtime.CompilerServices;
 
     internal partial class ErrorThrower
@@ -13,13 +13,13 @@ namespace ErrorHandling
         public static void Report(ErrorCode a)
         {
             // An empty string, not null, stands for "no detail text".
-            ReportCore(a, string.Empty, false);
+            RaiseError(a, string.Empty, false);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         public static void Report(ErrorCode a, string b)
         {
-            ReportCore(a, b, false);
+            RaiseError(a, b, false);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
@@ -33,13 +33,13 @@ namespace ErrorHandling
         [MethodImpl(MethodImplOptions.NoInlining)]
         public static void ReportWarning(ErrorCode a, string b)
         {
-            ReportCore(a, b, true);
+            RaiseError(a, b, true);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static void ReportCoreObject(ErrorCode a, object b, bool e)
         {
-            ReportCore(a, (string) b, e);
+            RaiseError(a, (string) b, e);
         }
     }
 }

@@ -1,10 +1,9 @@
 using System.Drawing.IconLib;
 using System.Runtime.InteropServices;
-using Authorship;
 
 namespace IconWriters
 {
-    [Credit("Doe, Jane")]
+    [Metadata.Credit("Doe, Jane")]
     internal class BmpIconWriter : IconImageBase
     {
         public BmpIconWriter()
@@ -26,7 +25,7 @@ namespace IconWriters
         {
             IconDataWriter.WriteHeader(sourceStream);
 
-            byte[] buffer = new byte[(ColorsInPalette * sizeof(PaletteModel.PaletteEntry))];
+            byte[] buffer = new byte[(ColorsInPalette * sizeof(BinaryLayout.ColorBytes))];
 
             // Pinned so the collector cannot move m_palette while Marshal.Copy reads it by
             // address.

@@ -18,7 +18,7 @@ namespace Resources
 
 		public uint Checksum;
 
-		public ResourceEntry[] Entries;
+		public global::Entries.ResourceEntry[] Entries;
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		public ResourceTable(Stream stream)
@@ -44,7 +44,7 @@ namespace Resources
 			Count = reader.ReadUInt16();
 			Checksum = ReadUInt32From(reader);
 			// Entries are read back to back, one per Count, straight after the eight header bytes.
-			Entries = new ResourceEntry[Count];
+			Entries = new global::Entries.ResourceEntry[Count];
 			for (int index = 0; index < Entries.Length; index++)
 			{
 				Entries[index].bdd(stream);
@@ -60,7 +60,7 @@ namespace Resources
 			WriteUInt32To(writer, Checksum);
 			// Count is written as stored, not taken from Entries.Length, so the two must agree for
 			// the output to read back.
-			foreach (ResourceEntry entry in Entries)
+			foreach (global::Entries.ResourceEntry entry in Entries)
 			{
 				entry.BJlJ81IHQ(stream);
 			}

@@ -21,6 +21,12 @@ namespace Sorting
 
         private ListSortDescriptionCollection colSorts;
 
+        /// <summary>Compares by each sort description in turn.</summary>
+        public PropertyComparer(ListSortDescriptionCollection sorts)
+        {
+            colSorts = sorts;
+        }
+
         public int CompareWithDirection(object a, object b, ListSortDirection e)
         {
             /* The possible numeric return values are:

@@ -1,10 +1,9 @@
 using System;
 using System.Runtime.InteropServices;
-using Attributes;
 using BitmapInfos;
 using IconInfos;
 using LoadLibraries;
-using Palettes;
+using BinaryLayout;
 using RasterOperations;
 
 namespace Win32Interop
@@ -13,7 +12,7 @@ namespace Win32Interop
     /// P/Invoke declarations for kernel32 resource and memory functions, gdi32 drawing and user32
     /// icon and DC functions.
     /// </summary>
-    [AuthorAttribute("Doe, Jordan")]
+    [Metadata.Credit("Doe, Jordan")]
     internal class Win32Native
     {
         [DllImport("kernel32.dll", EntryPoint = "CopyMemory")]
@@ -53,7 +52,7 @@ namespace Win32Interop
         /// length is in bytes, not palette entries.
         /// </summary>
         [DllImport("kernel32.dll", EntryPoint = "RtlMoveMemory")]
-        public unsafe static extern void MoveMemory(PaletteEntry* destination, byte* source, int length);
+        public unsafe static extern void MoveMemory(ColorBytes* destination, byte* source, int length);
 
         /// <summary>
         /// Use FindResource, then LoadResource, LockResource and SizeofResource. The locked pointer

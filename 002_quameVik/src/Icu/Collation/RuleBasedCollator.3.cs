@@ -20,7 +20,7 @@ namespace Icu.Collation
 
             public string ToManagedString()
             {
-                pytB2KGJJ0ZFE12ThI.CxnP0mpH5lXqJSRTBP status;
+                Interop.Errors.ErrorCode status;
                 int length;
                 IntPtr resultPtr = am.tXpNqnPHL(this, out length, out status);
 
@@ -31,7 +31,7 @@ namespace Icu.Collation
                 }
                 // The length counts UTF-16 code units, not bytes.
                 string result = Marshal.PtrToStringUni(resultPtr, length);
-                fboFNYgLGUf4iWgfOR.cVTpB56tIUMmLRZbJQ.jk(status);
+                ErrorHandling.ErrorThrower.Report(status);
                 return result;
             }
 

@@ -1,5 +1,6 @@
 using System;
 using System.Data;
+using System.IO;
 using System.Windows.Forms;
 
 namespace quameVik.CoreFoundation
@@ -16,6 +17,32 @@ namespace quameVik.CoreFoundation
         private static WebOperateDB instance = null;
         private static readonly object padlock = new object();
         private static readonly object lockobj = new object();
+
+        /// <summary>
+        /// Loads the table saved beside the program, or starts an empty one with its JSON column.
+        /// </summary>
+        internal WebOperateDB()
+        {
+            saveJsonPath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WebOperate.json");
+            if (File.Exists(saveJsonPath))
+            {
+                webDataSet = Common.Deserialize<DataSet>(saveJsonPath);
+            }
+            if (webDataSet == null)
+            {
+                webDataSet = new DataSet();
+            }
+            if (webDataSet.Tables.Count == 0)
+            {
+                webDataSet.Tables.Add(new DataTable());
+            }
+            dt = webDataSet.Tables[0];
+            // A table saved with no rows comes back without its column.
+            if (!dt.Columns.Contains(Common.GetResByKey("PkgDataName")))
+            {
+                dt.Columns.Add(Common.GetResByKey("PkgDataName"), typeof(string));
+            }
+        }
 
         /// <summary>
         /// 获取单例类对象

@@ -1,4 +1,3 @@
-using quameVik.Utility;
 using System.Collections.Generic;
 
 namespace quameVik.CoreFoundation {

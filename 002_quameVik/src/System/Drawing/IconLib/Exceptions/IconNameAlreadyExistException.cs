@@ -1,12 +1,11 @@
 using System;
-using Authorship;
 
 namespace System.Drawing.IconLib.Exceptions
 {
     /// <summary>
     /// Raised when an icon is added under a name that is already taken.
     /// </summary>
-    [Credit("Doe, Jane")]
+    [Metadata.Credit("Doe, Jane")]
     public class IconNameAlreadyExistException : System.Exception
     {
     }
