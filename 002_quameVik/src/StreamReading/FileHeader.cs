@@ -31,8 +31,8 @@ namespace StreamReading
         public ushort RecordLength;
         public fixed short Extra[10];
         /// <summary>
-        /// With Pack 2 there is no gap before this uint: 18 ushorts make 36 bytes, the two fixed
-        /// buffers add 28, and the uint adds 4, 68 bytes in all.
+        /// With Pack 2 there is no gap before this uint: 16 ushorts make 32 bytes, the two fixed
+        /// buffers add 28, and the uint adds 4, 64 bytes in all.
         /// </summary>
         public uint Crc;
 
