@@ -103,3 +103,11 @@ namespace TypeResolution
         public static RuntimeTypeHandle ResolveTypeHandle(int token) { return typeof(string).TypeHandle; }
     }
 }
+
+namespace PixelSnap
+{
+    internal partial class GridSnapper
+    {
+        internal static void FRWF7dXVl5oGAJAmHmA(object instance) { }
+    }
+}

@@ -175,6 +175,16 @@ namespace ArrayEnumeration {
 
 		private int count;
 
+		/// <summary>
+		/// Walks the first count items, starting before the first.
+		/// </summary>
+		public ArrayEnumerator(object[] items, int count)
+		{
+			this.items = items;
+			this.count = count;
+			index = -1;
+		}
+
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		public bool MoveNext()
 		{

@@ -4,6 +4,11 @@ namespace quameVik.Components
 {
     public partial class tbDataGridView : DataGridView
     {
+        public tbDataGridView()
+        {
+            RowTemplate = new tbDataGridViewRow();
+        }
+
         /// <summary>
         /// Matches a group-adding call: header text, row values, index string, insert position.
         /// </summary>

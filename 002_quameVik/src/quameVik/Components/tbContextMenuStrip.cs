@@ -1,0 +1,8 @@
+using System.Windows.Forms;
+
+namespace quameVik.Components
+{
+    public class tbContextMenuStrip : ContextMenuStrip
+    {
+    }
+}
