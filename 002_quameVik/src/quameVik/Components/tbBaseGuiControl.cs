@@ -58,11 +58,12 @@ namespace quameVik.Components
         }
 
         /// <summary>
-        /// The frame to draw: tbDraw.Normal, Hover, Down or Disabled.
+        /// The frame to draw: tbDraw.Normal, Hover, Down or Disabled; a read-only control that is
+        /// enabled keeps the normal frame.
         /// </summary>
-        internal int Look
+        internal int Look(bool readOnly)
         {
-            get { return !owner.Enabled ? tbDraw.Disabled : pressed ? tbDraw.Down : over ? tbDraw.Hover : tbDraw.Normal; }
+            return !owner.Enabled ? tbDraw.Disabled : readOnly ? tbDraw.Normal : pressed ? tbDraw.Down : over ? tbDraw.Hover : tbDraw.Normal;
         }
 
         private void Set(bool over, bool pressed)
@@ -218,11 +219,17 @@ namespace quameVik.Components
             TextRenderer.DrawText(g, text, font, bounds, color, flags);
         }
 
+        internal static string GetToolTip(Control control)
+        {
+            return toolTip == null ? string.Empty : toolTip.GetToolTip(control);
+        }
+
         /// <summary>
         /// Shows a text when the mouse rests on the control; an empty text shows none.
         /// </summary>
         internal static void SetToolTip(Control control, string text)
         {
+            text = text ?? string.Empty;
             if (text.Length > 0 || toolTip != null)
             {
                 if (toolTip == null)

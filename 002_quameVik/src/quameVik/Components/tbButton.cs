@@ -38,7 +38,6 @@ namespace quameVik.Components
         private bool readOnly;
         private bool autoSize;
         private bool autoSizeEx;
-        private string toolTipText = string.Empty;
         private bool showToolTipOnButton;
         private Color toolTipColor = Color.Gray;
         private Font toolTipFont;
@@ -126,18 +125,17 @@ namespace quameVik.Components
         /// </summary>
         public string tbToolTip
         {
-            get { return toolTipText; }
+            get { return tbDraw.GetToolTip(this); }
             set
             {
-                toolTipText = value ?? string.Empty;
-                tbDraw.SetToolTip(this, toolTipText);
+                tbDraw.SetToolTip(this, value);
                 Invalidate();
             }
         }
 
         private int Look
         {
-            get { return readOnly && Enabled ? tbDraw.Normal : Mouse.Look; }
+            get { return Mouse.Look(readOnly); }
         }
 
         protected override void OnLookChanged()
@@ -209,7 +207,7 @@ namespace quameVik.Components
             tbDraw.DrawText(g, Text, Font, textRect, color, textAlign, endEllipsis, shadow, shadowColor, shadowOffset);
             if (showToolTipOnButton)
             {
-                tbDraw.DrawText(g, toolTipText, toolTipFont ?? Font, content, toolTipColor, toolTipTextAlign, true, false, shadowColor, shadowOffset);
+                tbDraw.DrawText(g, tbToolTip, toolTipFont ?? Font, content, toolTipColor, toolTipTextAlign, true, false, shadowColor, shadowOffset);
             }
             if (iconMore)
             {

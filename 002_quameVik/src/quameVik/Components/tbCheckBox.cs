@@ -44,7 +44,6 @@ namespace quameVik.Components
         private Point shadowOffset = new Point(1, 1);
         private bool autoSizeEx;
         private bool readOnly;
-        private string toolTipText = string.Empty;
 
         public tbCheckBox()
         {
@@ -99,17 +98,8 @@ namespace quameVik.Components
 
         public string tbToolTip
         {
-            get { return toolTipText; }
-            set
-            {
-                toolTipText = value ?? string.Empty;
-                tbDraw.SetToolTip(this, toolTipText);
-            }
-        }
-
-        protected int Look
-        {
-            get { return readOnly && Enabled ? tbDraw.Normal : mouse.Look; }
+            get { return tbDraw.GetToolTip(this); }
+            set { tbDraw.SetToolTip(this, value); }
         }
 
         protected void Change<T>(ref T field, T value)
@@ -161,7 +151,7 @@ namespace quameVik.Components
 
         protected override void OnPaint(PaintEventArgs e)
         {
-            int look = Look;
+            int look = mouse.Look(readOnly);
             Rectangle backSource;
             Image background = Checked
                 ? tbDraw.Pick(imageBackground, imageBackgroundState, imageCheckedMouseLeave, imageCheckedMouseHover, imageCheckedMouseDown, look, out backSource)

@@ -151,7 +151,7 @@ namespace quameVik.Components
             if (showDot && dotImage != null)
             {
                 Rectangle source;
-                Image dot = tbDraw.Pick(dotImage, dotImageState, dotMouseLeave, dotMouseHover, dotMouseDown, Mouse.Look, out source);
+                Image dot = tbDraw.Pick(dotImage, dotImageState, dotMouseLeave, dotMouseHover, dotMouseDown, Mouse.Look(false), out source);
                 int x = Limit(played - source.Width / 2, 0, Math.Max(0, Width - source.Width));
                 tbDraw.DrawImage(g, dot, source, new Rectangle(x, (Height - source.Height) / 2, source.Width, source.Height));
             }
