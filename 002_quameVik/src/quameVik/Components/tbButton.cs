@@ -146,8 +146,8 @@ namespace quameVik.Components
             }
             else if (autoSizeEx)
             {
-                Rectangle ignored;
-                Width = tbDraw.FitWidth(Padding, CurrentIcon(out ignored) == null ? Size.Empty : ignored.Size, iconPlaceText, Text, Font) + (iconMore ? MoreArrowWidth : 0);
+                Rectangle iconSource;
+                Width = tbDraw.FitWidth(Padding, CurrentIcon(out iconSource) == null ? Size.Empty : iconSource.Size, iconPlaceText, Text, Font) + (iconMore ? MoreArrowWidth : 0);
             }
             base.OnLookChanged();
         }
