@@ -140,6 +140,7 @@ namespace quameVik.Components
 			// Adding 90 and wrapping with % 360 keeps the angle in 0..270, so four right turns
 			// return to 0 (0, 90, 180, 270, 0).
 			rotationAngle = checked(rotationAngle + 90) % 360;
+			RotateImage();
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -148,6 +149,7 @@ namespace quameVik.Components
 			// Adding 270 instead of subtracting 90 keeps the angle non-negative before the modulo:
 			// 0 becomes 270, not -90.
 			rotationAngle = checked(rotationAngle + 270) % 360;
+			ApplyRotation();
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]

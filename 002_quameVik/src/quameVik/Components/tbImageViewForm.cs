@@ -20,8 +20,8 @@ namespace quameVik.Components
 			// than loaded from a file.
 			HandCursor = new Cursor(new MemoryStream(quameVik.Components.My.Resources.Resources.hand_normal));
 			TEf3eudrss = new Cursor(new MemoryStream((byte[])apt()));
-			apl(ListView, true);
-			ListView.Columns.Clear();
+			apl(lvwThumbnail, true);
+			lvwThumbnail.Columns.Clear();
 			// The thumbnail list gets three columns whose headers come from the string table.
 			lvwThumbnail.Cursor = Cursors.Hand;
 			lvwThumbnail.Columns.Add(ResourceStrings.StringTable.fPWJxQAdM(107094));
@@ -47,7 +47,7 @@ namespace quameVik.Components
 			ScreenshotButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107556);
 			ScreenshotButton.tbBackgroundImageState = ImageState.ThreeState;
 			ScreenshotButton.tbBackgroundImage = quameVik.Components.My.Resources.Resources.view_screenshot;
-			ScreenshotButton.Click += gflaJ0NnA;
+			ScreenshotButton.Click += HandleSaveCopyClick;
 
 			RotateRightButton = new tbToolBarButton();
 			RotateRightButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107564);
@@ -107,13 +107,13 @@ namespace quameVik.Components
 			CloseButton = new tbToolBarButton();
 			CloseButton.tbBackgroundImageState = ImageState.ThreeState;
 			CloseButton.tbBackgroundImage = quameVik.Components.My.Resources.Resources.view_close;
-			CloseButton.Click += OnSZcRQDg;
+			CloseButton.Click += HandleCloseClick;
 
 			PrevButton = new tbToolBarButton();
 			PrevButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107714);
 			PrevButton.tbBackgroundImageState = ImageState.ThreeState;
 			PrevButton.tbBackgroundImage = quameVik.Components.My.Resources.Resources.view_prev;
-			PrevButton.Click += HandleLoadClick;
+			PrevButton.Click += (a, b) => SelectPreviousThumbnail();
 
 			NextButton = new tbToolBarButton();
 			NextButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107724);
@@ -125,49 +125,49 @@ namespace quameVik.Components
 			OriginalSizeButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107734);
 			OriginalSizeButton.tbBackgroundImageState = ImageState.ThreeState;
 			OriginalSizeButton.tbBackgroundImage = (Image)Z1d5jEzUNdqffNL57bq();
-			OriginalSizeButton.Click += HandleRotateClick;
+			OriginalSizeButton.Click += HandleLoadClick;
 
 			RotateLeftButton = new tbToolBarButton();
 			RotateLeftButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107746);
 			RotateLeftButton.tbBackgroundImageState = ImageState.ThreeState;
 			RotateLeftButton.tbBackgroundImage = quameVik.Components.My.Resources.Resources.view_rotate_left;
-			RotateLeftButton.Click += HandleFitClick;
+			RotateLeftButton.Click += RotateLeft;
 
 			SaveButton = new tbToolBarButton();
 			SaveButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107758);
 			SaveButton.tbBackgroundImageState = ImageState.ThreeState;
 			SaveButton.tbBackgroundImage = apv();
-			SaveButton.Click += HandleZoomInClick;
+			SaveButton.Click += HandleSaveCopyClick;
 
 			SuitSizeButton = new tbToolBarButton();
 			SuitSizeButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107766);
 			SuitSizeButton.tbBackgroundImageState = ImageState.ThreeState;
 			SuitSizeButton.tbBackgroundImage = quameVik.Components.My.Resources.Resources.view_suit_size;
-			SuitSizeButton.Click += HandleZoomOutClick;
+			SuitSizeButton.Click += HandleFitClick;
 
 			ActualSizeButton = new tbToolBarButton();
 			ActualSizeButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107778);
 			ActualSizeButton.tbBackgroundImageState = ImageState.ThreeState;
 			ActualSizeButton.tbBackgroundImage = (Image)jHt6pMzcsvF6wany8f1();
-			ActualSizeButton.Click += HandleInfoClick;
+			ActualSizeButton.Click += (a, b) => SetZoom(1f);
 
 			EditButton = new tbToolBarButton();
 			EditButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107790);
 			EditButton.tbBackgroundImageState = ImageState.ThreeState;
 			EditButton.tbBackgroundImage = quameVik.Components.My.Resources.Resources.view_edit;
-			EditButton.Click += kfre7xCdG;
+			EditButton.Click += HandleActionClick;
 
 			ZoomInButton = new tbToolBarButton();
 			ZoomInButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107798);
 			ZoomInButton.tbBackgroundImageState = ImageState.ThreeState;
 			ZoomInButton.tbBackgroundImage = quameVik.Components.My.Resources.Resources.view_zoom_in;
-			ZoomInButton.Click += HandleRefreshClick;
+			ZoomInButton.Click += HandleZoomInClick;
 
 			ZoomOutButton = new tbToolBarButton();
 			ZoomOutButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107806);
 			ZoomOutButton.tbBackgroundImageState = ImageState.ThreeState;
 			ZoomOutButton.tbBackgroundImage = (Image)apw();
-			ZoomOutButton.Click += HandleCloseClick;
+			ZoomOutButton.Click += HandleZoomOutClick;
 
 			ShareButton = new tbToolBarButton();
 			ShareButton.tbToolTip = Conversions.ToString(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ResourceStrings.StringTable.fPWJxQAdM(107814), ResourceStrings.StringTable.fPWJxQAdM(107832)));

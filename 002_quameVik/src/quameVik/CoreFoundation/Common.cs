@@ -1,4 +1,5 @@
 using System;
+using System.Diagnostics;
 using System.IO;
 using System.Resources;
 using Newtonsoft.Json;
@@ -68,6 +69,19 @@ namespace quameVik.CoreFoundation
         {
             Directory.CreateDirectory(Path.GetDirectoryName(Path.GetFullPath(path)));
             File.WriteAllText(path, JsonConvert.SerializeObject(obj, Formatting.Indented));
+        }
+
+        /// <summary>Opens a folder, a file or a web address with the program the system keeps for it.</summary>
+        public static void OpenExplorer(string path)
+        {
+            try
+            {
+                Process.Start(path);
+            }
+            catch (Exception ex)
+            {
+                LogException(ex.Message, "Common.OpenExplorer");
+            }
         }
 
         /// <summary>Reads an object back from a JSON file written by Serialize.</summary>

@@ -1,4 +1,5 @@
 using System;
+using System.Globalization;
 using System.IO;
 
 namespace quameVik.CoreFoundation
@@ -29,5 +30,9 @@ namespace quameVik.CoreFoundation
         {
             return Path.Combine(TempFolder, Guid.NewGuid().ToString("N"));
         }
+
+        /// <summary>The language of the screens: Simplified Chinese when the user's culture is zh-CN, else English.</summary>
+        public static LanguageType LangType { get; set; } =
+            CultureInfo.CurrentUICulture.Name == "zh-CN" ? LanguageType.zh_CN : LanguageType.en_US;
     }
 }
