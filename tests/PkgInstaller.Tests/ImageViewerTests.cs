@@ -19,6 +19,20 @@ public class ImageViewerTests
         return picture;
     }
 
+    /// <summary>The viewer, shown, on the pictures under the keys "0", "1" …, first showing the one under the key given.</summary>
+    private static tbImageViewForm Open(MainButtonType kind, string imageKey, params Image[] pictures)
+    {
+        tbImageViewForm viewer = new tbImageViewForm(null, kind, ToolBarButtonType.None);
+        for (int i = 0; i < pictures.Length; i++)
+        {
+            viewer.AddImage(i.ToString(), pictures[i]);
+        }
+        viewer.ImageKey = imageKey;
+        viewer.Show();
+        Application.DoEvents();
+        return viewer;
+    }
+
     private static void Click(Control button)
     {
         typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(button, new object[] { EventArgs.Empty });
@@ -35,17 +49,12 @@ public class ImageViewerTests
     {
         using (Bitmap wide = Picture(40, 20))
         using (Bitmap tall = Picture(30, 60))
-        using (tbImageViewForm viewer = new tbImageViewForm(null, MainButtonType.Download, ToolBarButtonType.None))
+        using (tbImageViewForm viewer = Open(MainButtonType.Download, "other", wide, tall))
         {
-            viewer.AddImage("wide.png", wide);
-            viewer.AddImage("tall.png", tall);
-            viewer.ImageKey = "other.png";
             Image saved = null;
             ImageEventArgs shared = null;
             viewer.imageSaveRequested += (s, e) => saved = e.Image;
             viewer.imageSelected += (s, e) => shared = e;
-            viewer.Show();
-            Application.DoEvents();
 
             // An unknown key shows the first picture; previous and next wrap round.
             Click(viewer.UploadButton);
@@ -94,13 +103,8 @@ public class ImageViewerTests
     {
         using (Bitmap big = Picture(4000, 100))
         using (Bitmap small = Picture(50, 50))
-        using (tbImageViewForm viewer = new tbImageViewForm(null, MainButtonType.Cover, ToolBarButtonType.None))
+        using (tbImageViewForm viewer = Open(MainButtonType.Cover, "0", big, small))
         {
-            viewer.AddImage("big.png", big);
-            viewer.AddImage("small.png", small);
-            viewer.ImageKey = "big.png";
-            viewer.Show();
-            Application.DoEvents();
 
             float fit = viewer.zoomFactor;
             Assert.Equal(viewer.ClientSize.Width / 4000f, fit, 3);

@@ -420,175 +420,46 @@ namespace quameVik.Components
 
         // Texts.
 
-        private static object GetLanguageText(LanguageInterface language, string key)
-        {
-            return language.GetString(key);
-        }
-
-        private static void UpdateButtonText(tbToolBarButton button, object text)
-        {
-            button.tbToolTip = Conversions.ToString(text);
-        }
-
-        private static void AssignButtonText(tbToolBarButton button, object text)
-        {
-            button.tbText = Conversions.ToString(text);
-        }
-
-        private static object ToText(object value)
-        {
-            return Conversions.ToString(value);
-        }
-
-        private static object ChooseValue(bool condition, object whenTrue, object whenFalse)
-        {
-            return Interaction.IIf(condition, whenTrue, whenFalse);
-        }
-
-        private static string FormatText(string format, string value)
-        {
-            return string.Format(format, value);
-        }
-
-        private static object CombineText(object first, string second)
-        {
-            return Conversions.ToString(first) + second;
-        }
-
-        private static LanguageType GetLanguageType()
-        {
-            return Folder.LangType;
-        }
+        private static object GetLanguageText(LanguageInterface language, string key) { return language.GetString(key); }
+        private static void UpdateButtonText(tbToolBarButton button, object text) { button.tbToolTip = Conversions.ToString(text); }
+        private static void AssignButtonText(tbToolBarButton button, object text) { button.tbText = Conversions.ToString(text); }
+        private static object ToText(object value) { return Conversions.ToString(value); }
+        private static object ChooseValue(bool condition, object whenTrue, object whenFalse) { return Interaction.IIf(condition, whenTrue, whenFalse); }
+        private static string FormatText(string format, string value) { return string.Format(format, value); }
+        private static object CombineText(object first, string second) { return Conversions.ToString(first) + second; }
+        private static LanguageType GetLanguageType() { return Folder.LangType; }
 
         // The picture, the thumbnail list and its items.
 
-        private static object GetImageKey(tbImageViewForm form)
-        {
-            return form.ImageKey ?? string.Empty;
-        }
-
-        private static object GetThumbnailView(tbImageViewForm form)
-        {
-            return form.lvwThumbnail;
-        }
-
-        private static object GetCurrentImage(tbImageViewForm form)
-        {
-            return form.displayImage;
-        }
-
-        private static object CloneImage(Image image)
-        {
-            return image.Clone();
-        }
-
-        private static void RotateFlipImage(Image image, RotateFlipType type)
-        {
-            image.RotateFlip(type);
-        }
-
-        private static object GetItems(ListView view)
-        {
-            return view.Items;
-        }
-
-        private static object GetSelectedItems(object view)
-        {
-            return ((ListView)view).SelectedItems;
-        }
-
-        private static int GetSelectedCount(ListView.SelectedListViewItemCollection items)
-        {
-            return items.Count;
-        }
-
-        private static object GetSelectedItemAt(ListView.SelectedListViewItemCollection items, int index)
-        {
-            return items[index];
-        }
-
-        private static int GetItemCount(ListView.ListViewItemCollection items)
-        {
-            return items.Count;
-        }
-
-        private static object GetItemAt(ListView.ListViewItemCollection items, int index)
-        {
-            return items[index];
-        }
-
-        private static int GetItemIndex(ListViewItem item)
-        {
-            return item.Index;
-        }
-
-        private static void EnsureItemVisible(ListViewItem item)
-        {
-            item.EnsureVisible();
-        }
+        private static object GetImageKey(tbImageViewForm form) { return form.ImageKey ?? string.Empty; }
+        private static object GetThumbnailView(tbImageViewForm form) { return form.lvwThumbnail; }
+        private static object GetCurrentImage(tbImageViewForm form) { return form.displayImage; }
+        private static object CloneImage(Image image) { return image.Clone(); }
+        private static void RotateFlipImage(Image image, RotateFlipType type) { image.RotateFlip(type); }
+        private static object GetItems(ListView view) { return view.Items; }
+        private static object GetSelectedItems(object view) { return ((ListView)view).SelectedItems; }
+        private static int GetSelectedCount(ListView.SelectedListViewItemCollection items) { return items.Count; }
+        private static object GetSelectedItemAt(ListView.SelectedListViewItemCollection items, int index) { return items[index]; }
+        private static int GetItemCount(ListView.ListViewItemCollection items) { return items.Count; }
+        private static object GetItemAt(ListView.ListViewItemCollection items, int index) { return items[index]; }
+        private static int GetItemIndex(ListViewItem item) { return item.Index; }
+        private static void EnsureItemVisible(ListViewItem item) { item.EnsureVisible(); }
 
         // The obfuscated members: the bar whose background the form shows through, the thumbnail
         // list's selection kept visible while the tool buttons have the focus, the images and the
         // dragging cursor, and the share tag passed on as it is.
 
-        private static object DvNfNePoyhPO3hA0iiV(tbImageViewForm form)
-        {
-            return form.pnlTool;
-        }
-
-        private static void apl(ListView view, bool value)
-        {
-            view.HideSelection = !value;
-        }
-
-        private static object apt()
-        {
-            return My.Resources.Resources.hand_normal;
-        }
-
-        private static object apu(object value)
-        {
-            return value;
-        }
-
-        private static Image apv()
-        {
-            return My.Resources.Resources.view_save;
-        }
-
-        private static object apw()
-        {
-            return My.Resources.Resources.view_zoom_out;
-        }
-
-        private static object apx()
-        {
-            return My.Resources.Resources.view_prev;
-        }
-
-        private static object ap4jt5zVT6Hgjkrnihj()
-        {
-            return My.Resources.Resources.view_next;
-        }
-
-        private static object jQBBdRzdhne7pWbsjCu()
-        {
-            return My.Resources.Resources.view_rotate_left;
-        }
-
-        private static object Z1d5jEzUNdqffNL57bq()
-        {
-            return My.Resources.Resources.view_original_size;
-        }
-
-        private static object jHt6pMzcsvF6wany8f1()
-        {
-            return My.Resources.Resources.view_actual_size;
-        }
-
-        private static object PSfYcizfgOGLgrsdtxI()
-        {
-            return My.Resources.Resources.view_tecent;
-        }
+        private static object DvNfNePoyhPO3hA0iiV(tbImageViewForm form) { return form.pnlTool; }
+        private static void apl(ListView view, bool value) { view.HideSelection = !value; }
+        private static object apt() { return My.Resources.Resources.hand_normal; }
+        private static object apu(object value) { return value; }
+        private static Image apv() { return My.Resources.Resources.view_save; }
+        private static object apw() { return My.Resources.Resources.view_zoom_out; }
+        private static object apx() { return My.Resources.Resources.view_prev; }
+        private static object ap4jt5zVT6Hgjkrnihj() { return My.Resources.Resources.view_next; }
+        private static object jQBBdRzdhne7pWbsjCu() { return My.Resources.Resources.view_rotate_left; }
+        private static object Z1d5jEzUNdqffNL57bq() { return My.Resources.Resources.view_original_size; }
+        private static object jHt6pMzcsvF6wany8f1() { return My.Resources.Resources.view_actual_size; }
+        private static object PSfYcizfgOGLgrsdtxI() { return My.Resources.Resources.view_tecent; }
     }
 }
