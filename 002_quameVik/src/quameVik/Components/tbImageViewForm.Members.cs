@@ -86,9 +86,8 @@ namespace quameVik.Components
             BackColor = DarkColor;
             lvwThumbnail = new tbListView();
             lvwThumbnail.Dock = DockStyle.Bottom;
-            lvwThumbnail.Height = 100;
+            lvwThumbnail.Height = 116;
             lvwThumbnail.View = View.LargeIcon;
-            lvwThumbnail.Alignment = ListViewAlignment.Left;
             lvwThumbnail.MultiSelect = false;
             lvwThumbnail.BackColor = Color.FromArgb(48, 48, 48);
             lvwThumbnail.ForeColor = Color.White;
