@@ -6,9 +6,15 @@ cd "$(dirname "$0")"
 runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
 out=$(mktemp -d)
 status=0
+# One X server for the whole run; -displayfd picks a free display and says when it is ready.
+Xvfb -displayfd 1 -screen 0 1280x1024x24 -nolisten tcp > "$out/display" 2>/dev/null &
+xvfb=$!
+trap 'kill $xvfb 2>/dev/null' EXIT
+for i in $(seq 100); do [ -s "$out/display" ] && break; sleep 0.1; done
+export DISPLAY=:$(head -1 "$out/display")
 for t in PkgInstaller.Tests App.Tests; do
     dll=tests/$t/bin/Debug/net48/$t.dll
-    MONO_IOMAP=all xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" "$dll" -noshadow -nologo -xml "$out/$t.xml" || status=1
+    MONO_IOMAP=all mono "$runner" "$dll" -noshadow -nologo -parallel none -xml "$out/$t.xml" || status=1
 done
 python3 - "$out" <<'PY'
 import glob, sys, xml.etree.ElementTree as ET

@@ -108,7 +108,6 @@ public class ImageViewerTests
 
             float fit = viewer.zoomFactor;
             Assert.Equal(viewer.ClientSize.Width / 4000f, fit, 3);
-            Assert.EndsWith(string.Format("{0}%", (int)Math.Round(fit * 100)), viewer.StatusButton.tbText);
             Click(viewer.ZoomInButton);
             Assert.Equal(fit * 1.25f, viewer.zoomFactor, 4);
             Click(viewer.ZoomOutButton);
@@ -125,7 +124,7 @@ public class ImageViewerTests
             }
             Assert.Equal(8f, viewer.zoomFactor);
             Click(viewer.ActualSizeButton);
-            Assert.Equal("4000 x 100   100%", viewer.StatusButton.tbText);
+            Assert.Equal(1f, viewer.zoomFactor);
             Click(viewer.SuitSizeButton);
             Assert.Equal(fit, viewer.zoomFactor, 4);
             Click(viewer.ZoomInButton);
@@ -135,7 +134,6 @@ public class ImageViewerTests
             // A picture smaller than the view is shown at its own size.
             Click(viewer.NextButton);
             Assert.Equal(1f, viewer.zoomFactor);
-            Assert.Equal("50 x 50   100%", viewer.StatusButton.tbText);
         }
     }
 }

@@ -54,10 +54,8 @@ namespace quameVik.Components
         private Image vph3Ntmov2;
         private Image jx03R4SqlK;
 
-        // Before a language is given, the name text shows the picture's name and the status text
-        // its size and zoom.
-        private string SaveMessage = "{0}";
-        private string StatusFormat = "{0} x {1}   {3}%";
+        private string SaveMessage = string.Empty;
+        private string StatusFormat = string.Empty;
         private string rotateTooltip;
         private string zoomTooltip;
 
