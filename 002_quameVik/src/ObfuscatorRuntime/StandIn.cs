@@ -101,5 +101,6 @@ namespace TypeResolution
     public static class TypeResolver
     {
         public static RuntimeTypeHandle ResolveTypeHandle(int token) { return typeof(string).TypeHandle; }
+        public static RuntimeTypeHandle dJCx5uKTx4emC(int token) { return typeof(quameVik.CoreFoundation.kApplicationStatus).TypeHandle; }
     }
 }

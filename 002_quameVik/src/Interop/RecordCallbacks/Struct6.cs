@@ -1,5 +1,5 @@
 using System.Runtime.InteropServices;
-using Interop.Records;
+using RecordData = Device.Interop.ConnectNotificationPacket;
 
 namespace Interop.RecordCallbacks
 {

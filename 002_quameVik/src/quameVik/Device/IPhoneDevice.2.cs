@@ -141,8 +141,8 @@ namespace quameVik.Device
 					{
 						// 获取*.app文件名
 						string fileName = Path.GetFileName(directories[0]);
-						text6 = Path.Combine(tmpPath, "Payload\\" + fileName);
-						text = Path.Combine(text6, "iTunesMetadata.plist");
+						text6 = Path.Combine(tmpPath, "Payload", fileName);
+						text = Path.Combine(tmpPath, "iTunesMetadata.plist");
 						list.Add(text);
 						list.Add(Path.Combine(tmpPath, "iTunesArtwork"));
 						list.Add(Path.Combine(tmpPath, "iTunesArtwork@2x"));
@@ -187,7 +187,7 @@ namespace quameVik.Device
 								list.Add(Path.Combine(text6, text2));
 								// Keys must be unique: an icon name listed twice makes Add throw,
 								// and the catch below then turns the whole unzip into a failure.
-								parsArray.Add("Payload/" + text2, true);
+								parsArray.Add("Payload/" + Path.GetFileName(text6) + "/" + text2, true);
 							}
 							if (Utility.unzip(ipaPath, tmpPath, parsArray, list2, true, true, true, null) <= 0)
 							{
@@ -294,7 +294,7 @@ namespace quameVik.Device
 		{
 			bool flag = true;
 			// 手机上的目标目录
-			string toDirectory = string.Concat("STAGING_DIRECTORY_PREFIX", packageInfoRyc.Identifier);
+			string toDirectory = string.Concat("/PublicStaging/", packageInfoRyc.Identifier);
 			Dictionary<string, string> filesToCopy = new Dictionary<string, string>();
 			// 本地解压目录
 			string tmpPath = string.Concat(GetPublicStagingFolder(), Path.GetFileName(packageInfoRyc.PackagePath));
@@ -334,7 +334,7 @@ namespace quameVik.Device
 						continue;
 					}
 					fileName = Path.GetFileName(localPath);
-					targetPath = string.Concat(filesToCopy[localPath], "PATH_SEPARATOR", fileName);
+					targetPath = string.Concat(filesToCopy[localPath], "/", fileName);
 					bool copied = CopyToPhoneByAFC(localPath, targetPath, null);
 					if (!copied)
 					{
@@ -420,7 +420,7 @@ namespace quameVik.Device
 				ProjectData.ClearProjectError();
 			}
 			// 传送文件目标目录
-			string toDirectory = string.Concat("", Path.GetFileName(packageInfoRyc.PackagePath));
+			string toDirectory = string.Concat("/PublicStaging/", Path.GetFileName(packageInfoRyc.PackagePath));
 			// Success is judged only by whether the target exists on the phone afterwards, not by
 			// the native return value, so a leftover folder from an earlier run also counts as
 			// success.
@@ -481,9 +481,9 @@ namespace quameVik.Device
 				}
 				// 当前传送的本地文件
 				string FilePathStr = string.Empty;
-				if (dictionary.ContainsKey("PercentComplete"))
+				if (dictionary.ContainsKey("Path"))
 				{
-					FilePathStr = Conversions.ToString(dictionary["PercentComplete"]);
+					FilePathStr = Conversions.ToString(dictionary["Path"]);
 				}
 				if (!File.Exists(FilePathStr))
 				{
@@ -525,9 +525,9 @@ namespace quameVik.Device
 				{
 					DataTransferEventArgsRyc.TransSize = ConvertToLong(dictionary["Bytes"]);
 				}
-				if (dictionary.ContainsKey("CURRENT_BYTES_KEY"))
+				if (dictionary.ContainsKey("Bytes"))
 				{
-					currentBytes = Conversions.ToLong(dictionary["CURRENT_BYTES_KEY"]);
+					currentBytes = Conversions.ToLong(dictionary["Bytes"]);
 				}
 				// 已传送大小没有变化则不通知
 				if (lastBytes == currentBytes)
@@ -535,9 +535,9 @@ namespace quameVik.Device
 					return;
 				}
 				transferHandler(DataTransferEventArgsRyc);
-				if (transferInfo != null && transferInfo.ContainsKey("SAVED_BYTES_KEY"))
+				if (transferInfo != null && transferInfo.ContainsKey("LAST_BYTES_KEY"))
 				{
-					transferInfo["SAVED_BYTES_KEY"] = currentBytes;
+					transferInfo["LAST_BYTES_KEY"] = currentBytes;
 				}
 			}
 			catch (Exception ex)

@@ -252,9 +252,7 @@ namespace quameVik.Device
                         }
 
                         int_Recved = checked(int_Recved + (uint)int_Status);
-                        // ToInt32 throws OverflowException when the address does not fit in 32
-                        // bits, so this step assumes a 32-bit process.
-                        hPtr = new IntPtr(checked(hPtr.ToInt32() + int_Status));
+                        hPtr = IntPtr.Add(hPtr, int_Status);
                     }
 
                     // 把数据返回
@@ -301,16 +299,15 @@ namespace quameVik.Device
             try
             {
                 // 先发送文件名
-                uint uint_NameLen = DeviceInterop.MobileDeviceNative.htonl(checked((uint)str_Path.Length));
+                int int_NameBytes = Encoding.UTF8.GetByteCount(str_Path);
+                uint uint_NameLen = DeviceInterop.MobileDeviceNative.htonl(checked((uint)int_NameBytes));
                 if (DeviceInterop.MobileDeviceNative.send(int_Socket, ref uint_NameLen, 4, 0) != 4)
                 {
                     return false;
                 }
 
-                IntPtr hName = global::quameVik.CoreFoundation.CoreFoundation.StringToHeap(str_Path, Encoding.UTF8);
-                // Sends str_Path.Length bytes from the UTF-8 heap copy; a non-ASCII path has more
-                // UTF-8 bytes than this, and the name is cut short.
-                if (DeviceInterop.MobileDeviceNative.send(int_Socket, hName, str_Path.Length, 0) != str_Path.Length)
+                IntPtr hName = global::quameVik.Device.CoreFoundation.StringToHeap(str_Path, Encoding.UTF8);
+                if (DeviceInterop.MobileDeviceNative.send(int_Socket, hName, int_NameBytes, 0) != int_NameBytes)
                 {
                     return false;
                 }

@@ -2,6 +2,7 @@ namespace quameVik.Device
 {
 	using Microsoft.VisualBasic;
 	using Microsoft.VisualBasic.CompilerServices;
+	using Microsoft.VisualBasic.Devices;
 	using Microsoft.VisualBasic.MyServices;
 	using System;
 	using System.Collections.Generic;
@@ -338,7 +339,7 @@ namespace quameVik.Device
 					// overwrite too, and a missing source copies nothing.
 					if (System.IO.Directory.Exists(sourcePath))
 					{
-						((FileSystemProxy)GetServerFileSystem(ProjectServices.MyProject.Computer)).CopyDirectory(sourcePath, targetPath, true);
+						((FileSystemProxy)GetServerFileSystem(new ServerComputer())).CopyDirectory(sourcePath, targetPath, true);
 					}
 					else if (FileExists(sourcePath))
 					{

@@ -1,0 +1,8 @@
+#!/usr/bin/env bash
+# Builds the native stand-in for the Apple device stack (appledevice.c) into stubs/out/.
+set -euo pipefail
+cd "$(dirname "$0")"
+mkdir -p out
+for lib in iTunesMobileDevice AirTrafficHost; do
+    gcc -shared -fPIC -O2 -Wall -Wno-format-truncation -o "out/lib$lib.so" appledevice.c -lpthread
+done
