@@ -37,19 +37,19 @@ namespace quameVik.Device
         public string Identifier = string.Empty;
         public string SerialNumber = string.Empty;
         public string ProductType = string.Empty;
-        public string ProductName = string.Empty;
+        private string ProductName = string.Empty;
         /// <summary>The system version, e.g. "12.4.1".</summary>
         public string ProductVersion = string.Empty;
-        public string ICCID = string.Empty;
-        public string BackupPassword = string.Empty;
-        public string EncryptionSalt = string.Empty;
+        private string ICCID = string.Empty;
+        private string BackupPassword = string.Empty;
+        private string EncryptionSalt = string.Empty;
         public bool IsUSBMode;
         public bool Jailbreaked;
         public readonly iPhonePath iPath = new iPhonePath();
 
         public bool IsConnected { get; private set; }
 
-        public string SystemVersion
+        private string SystemVersion
         {
             get { return ProductVersion; }
         }
@@ -162,13 +162,13 @@ namespace quameVik.Device
             return started;
         }
 
-        public object GetDeviceValue(DeviceInfoKey key)
+        private object GetDeviceValue(DeviceInfoKey key)
         {
             return GetDeviceValue(key.ToString(), null);
         }
 
         /// <summary>A value of the device; the values of the default domain were read at connect.</summary>
-        public object GetDeviceValue(string key, string domain)
+        private object GetDeviceValue(string key, string domain)
         {
             if (domain == null && deviceValues.ContainsKey(key))
             {
