@@ -1,21 +1,9 @@
-using System;
 using System.Diagnostics;
 
 namespace quameVik.CoreFoundation
 {
-    public static class Common
+    public partial class Common
     {
-        /// <summary>
-        /// Key of the keyed package format. The key is not part of the source, so it is empty and
-        /// keyed packages cannot be read (see ZipInputStreamExtensions).
-        /// </summary>
-        public static byte[] RgbKey = new byte[0];
-
-        public static void Log(string message)
-        {
-            Trace.WriteLine(message);
-        }
-
         public static void LogException(string message)
         {
             Trace.WriteLine(message, "Exception");

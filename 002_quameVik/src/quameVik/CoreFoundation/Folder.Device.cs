@@ -2,7 +2,7 @@ using System.IO;
 
 namespace quameVik.CoreFoundation
 {
-    public static class Folder
+    public partial class Folder
     {
         /// <summary>
         /// Local folder where packages are unpacked before their files go to a device; ends with a
