@@ -11,14 +11,13 @@ using quameVik.Android;
 using quameVik.Components;
 using quameVik.Device;
 using ICSharpCode.SharpZipLib.Zip;
-using quameVik.Sqlite;
-using quameVik.Web;
 using quameVik.PkgInstaller.My;
 using ProtoBuf;
-using Resources = quameVik.PkgInstaller.My.Resources.Resources;
 
 namespace quameVik.PkgInstaller
 {
+	using Resources = quameVik.PkgInstaller.My.Resources.Resources;
+
 	public partial class ApkInfoForm
 	{
 		#region 删除apk文件关联
@@ -340,7 +339,7 @@ namespace quameVik.PkgInstaller
 
 		private bool IsApkFile(string filepath)
 		{
-			return filepath.ToLower().EndsWith(".jar");
+			return filepath.ToLower().EndsWith(".apk");
 		}
 	}
 }

@@ -46,7 +46,7 @@ namespace quameVik.PkgInstaller
             }
             if ((a == null) || !IsDeviceConnected(a))
             {
-                this.lblInstallDeviceInfo.Text = (string)FormatString(Language.GetString("Devices connected: "), this.deviceGrid.Rows.Count);
+                this.lblInstallDeviceInfo.Text = (string)FormatString(Language.GetString("Devices connected: "), this.connectedDevices.Count);
                 return;
             }
             string text = "手机" + a.DeviceName;
