@@ -6,7 +6,7 @@ Partial Friend Class MessageBubble
     Public Event Reply(ByVal sender As Object, ByVal e As quameVik.VoidEventArgs)
     Public Event Resend(ByVal sender As Object, ByVal e As quameVik.VoidEventArgs)
 
-    Protected LanguageInterface As quameVik.CoreFoundation.LanguageInterface
+    Protected LanguageInterface As New quameVik.CoreFoundation.LanguageInterface
     Private hasFinished As Boolean
     Private isLeft As Boolean
     Private CSI As quameVik.ContactSelectInfo
@@ -120,7 +120,9 @@ Partial Friend Class MessageBubble
     End Sub
 
     Private Sub Item_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
-        Me.ctrlSender.Visible = Me.lblStatus.Visible = Me.picStatus.Visible = False
+        Me.ctrlSender.Visible = False
+        Me.lblStatus.Visible = False
+        Me.picStatus.Visible = False
     End Sub
 
     Private Sub lblForward_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -734,9 +734,9 @@ Namespace quameVik
         ''' 排序方式
         ''' </summary>
         ''' <remarks></remarks>
-        Private mSortType As CoreModule.SortType
+        Private mSortType As SortType
 
-        Public Sub New(tempType As CoreModule.SortType)
+        Public Sub New(tempType As SortType)
             mSortType = tempType
         End Sub
 

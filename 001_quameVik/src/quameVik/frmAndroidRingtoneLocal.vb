@@ -11,7 +11,7 @@ Public Partial Class frmAndroidRingtoneLocal
 
     ''' <summary>
     ''' Shared, so every instance of this form uses the same watcher, and each call to
-    ''' InitDataGridView adds one more Renamed handler to it.
+    ''' InitDataGridView adds one more Renamed, Created and Deleted handler to it.
     ''' </summary>
     Shared FileWatcher As FileSystemWatcher = New FileSystemWatcher()
 
@@ -63,6 +63,8 @@ Public Partial Class frmAndroidRingtoneLocal
         FileWatcher.IncludeSubdirectories = False
         FileWatcher.EnableRaisingEvents = True
         AddHandler FileWatcher.Renamed, AddressOf mfileWatcher_Renamed
+        AddHandler FileWatcher.Created, AddressOf mfileWatcher_Created
+        AddHandler FileWatcher.Deleted, AddressOf mfileWatcher_Deleted
 
     End Sub
 
@@ -80,6 +82,9 @@ Public Partial Class frmAndroidRingtoneLocal
 
         '文件不存在则跳出
         If (Not File.Exists(strNewFile)) Then Exit Sub
+
+        ' The row of the old name goes; the file is listed under its new name.
+        Me.DeleteMusicFile(strOldFile)
 
         ' If a row already holds the new path, only its Tag is reset and no duplicate row is
         ' added.
@@ -154,7 +159,7 @@ Public Partial Class frmAndroidRingtoneLocal
 
     Private Sub DeleteMusicFile(ByVal strOldFile As String)
 
-        If Not Me.btnDelete.Enabled = 0 Then Exit Sub
+        If Not Me.btnDelete.Enabled Then Exit Sub
 
         For Each dgvrow As DataGridViewRow In Me.dgvLocal.Rows
 

@@ -1,0 +1,28 @@
+Imports System.Drawing
+Imports MessageControls
+Imports quameVik.CoreFoundation.DataModels
+
+Public Class MessageBubbleTests
+
+    <Fact>
+    Public Sub ShowsAMessageWithItsSenderInTheSendersColour()
+        Using form As New Form(), bubble As New MessageBubble(New Message(MessageSenderType.Contact, "<b>Alice</b>", "Hello there"))
+            form.Controls.Add(bubble)
+            form.Show()
+            Application.DoEvents()
+            Assert.Equal("Hello there", bubble.rtxtMessage.Text)
+            Assert.Equal("Alice", bubble.ctrlSender.Text)
+            Assert.NotNull(bubble.ctrlSender.BackgroundImage)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AMessageOfTheProgramShowsTheTextOfItsKeyOnBlue()
+        Using bubble As New MessageBubble(New Message(MessageSenderType.quameVik, "quameVik", "", "MESSAGE_KEY"))
+            Assert.Equal("MESSAGE_KEY", bubble.rtxtMessage.Text)
+            Assert.Equal(Color.DodgerBlue, bubble.ctrlSender.BackColor)
+            Assert.Null(bubble.ctrlSender.BackgroundImage)
+        End Using
+    End Sub
+
+End Class
