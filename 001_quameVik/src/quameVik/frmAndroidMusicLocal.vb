@@ -1,5 +1,4 @@
 Imports System.IO
-Imports quameVik.Android
 Imports quameVik.Components
 
 Namespace quameVik
@@ -72,7 +71,7 @@ Namespace quameVik
             Me.dgvLocal.SelectionMode = DataGridViewSelectionMode.FullRowSelect
             Me.dgvLocal.BackgroundColor = Color.White
 
-            Dim colTitle As New DataGridViewTextBoxColumn With {.Name = "Title", .HeaderText = "标题", .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill}
+            Dim colTitle As New DataGridViewTextBoxColumn With {.Name = "Title", .HeaderText = "名称", .AutoSizeMode = DataGridViewAutoSizeColumnMode.Fill}
             ' The size in KB, kept as a number so that the list sorts by it.
             Dim colSize As New DataGridViewTextBoxColumn With {.Name = "Size", .HeaderText = "大小", .Width = 100}
             colSize.DefaultCellStyle.Format = "#,##0' KB'"
@@ -114,12 +113,11 @@ Namespace quameVik
         End Sub
 
         ''' <summary>
-        ''' Inserts a row for the file at the index: its title (the title tag, else the file name),
-        ''' its size and its path. The row is hidden when it does not match the search.
+        ''' Inserts a row for the file at the index: its name, its size and its path. The row is
+        ''' hidden when it does not match the search.
         ''' </summary>
         Protected Sub MusicRowAdd(ByVal strFile As String, ByVal index As Integer)
-            Dim music As Track = Track.FromLocalFile(strFile)
-            Me.dgvLocal.Rows.Insert(index, music.Title, CLng(Math.Ceiling(New FileInfo(strFile).Length / 1024.0)), strFile)
+            Me.dgvLocal.Rows.Insert(index, Path.GetFileName(strFile), CLng(Math.Ceiling(New FileInfo(strFile).Length / 1024.0)), strFile)
             Me.dgvLocal.Rows(index).Visible = Me.SearchToolStrip.Matches(Me.dgvLocal.Rows(index))
         End Sub
 
@@ -168,14 +166,14 @@ Namespace quameVik
     End Class
 
     ''' <summary>
-    ''' The search strip of a list page: a search box that shows only the rows whose title holds
+    ''' The search strip of a list page: a search box that shows only the rows whose name holds
     ''' its text, and the number of rows shown.
     ''' </summary>
     Public Class MusicSearchStrip
         Inherits ToolStrip
 
         Private ReadOnly grid As DataGridView
-        Private ReadOnly txtSearch As New ToolStripTextBox With {.Width = 200}
+        Private ReadOnly txtSearch As New ToolStripTextBox With {.AutoSize = False, .Size = New Size(200, 21)}
         Private ReadOnly lblNumber As New ToolStripLabel With {.Alignment = ToolStripItemAlignment.Right}
 
         Public Sub New(ByVal grid As DataGridView)

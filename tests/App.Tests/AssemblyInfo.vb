@@ -1,0 +1,2 @@
+' The tests show windows, and libgdiplus under Mono does not draw on two threads at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
