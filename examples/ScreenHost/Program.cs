@@ -1,37 +1,50 @@
 using System;
+using System.Drawing;
 using System.Windows.Forms;
+using quameVik.Components;
 
 /// <summary>
-/// The example host: it plays the larger host program that opened the screens which nothing in
-/// this program opens, and shows one of them on a file or folder.
+/// Plays the larger host program for the screens that nothing in this program opens: given a
+/// screen's name and its file(s), it creates that screen from the project's classes and shows it.
+///   ScreenHost viewer a.png b.jpg   the picture viewer on the pictures given
+///   ScreenHost ringtone-local dir   the local ring-tone page of an Android device on a folder
 /// </summary>
-static class Program
+internal static class Program
 {
     [STAThread]
-    static int Main(string[] args)
+    private static int Main(string[] args)
     {
-        Form form = args.Length == 2 ? Open(args[0], args[1]) : null;
-        if (form == null)
+        if (args.Length < 2)
         {
-            Console.Error.WriteLine("usage: ScreenHost.exe <screen> <file or folder>\nscreens: ringtone-local <folder>");
+            Console.Error.WriteLine("usage: ScreenHost viewer picture... | ScreenHost ringtone-local folder");
             return 2;
         }
-        Application.Run(form);
-        return 0;
-    }
-
-    private static Form Open(string screen, string path)
-    {
-        switch (screen)
+        Application.EnableVisualStyles();
+        Form screen;
+        switch (args[0])
         {
+            case "viewer":
+                tbImageViewForm viewer = new tbImageViewForm(null, MainButtonType.Download, ToolBarButtonType.None);
+                for (int i = 1; i < args.Length; i++)
+                {
+                    viewer.AddImage(args[i], Image.FromFile(args[i]));
+                }
+                viewer.ImageKey = args[1];
+                viewer.imageSaveRequested += (s, e) => Console.WriteLine("imageSaveRequested: {0}x{1}", e.Image.Width, e.Image.Height);
+                viewer.imageSelected += (s, e) => Console.WriteLine("imageSelected: {0} {1}x{2}", e.Tag, e.Image.Width, e.Image.Height);
+                screen = viewer;
+                break;
             case "ringtone-local":
-                // The local ring-tone page of an Android device lists the ring tones of its folder.
-                quameVik.Core.CPath.DocumentsThemes = path;
+                quameVik.Core.CPath.DocumentsThemes = args[1];
                 quameVik.frmAndroidRingtoneLocal page = new quameVik.frmAndroidRingtoneLocal();
-                page.Load += (sender, e) => page.LoadRingtone();
-                return page;
+                page.Load += (s, e) => page.LoadRingtone();
+                screen = page;
+                break;
             default:
-                return null;
+                Console.Error.WriteLine("unknown screen: " + args[0]);
+                return 2;
         }
+        Application.Run(screen);
+        return 0;
     }
 }
