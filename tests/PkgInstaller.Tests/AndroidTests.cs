@@ -8,6 +8,7 @@ using quameVik.Android;
 using quameVik.CoreFoundation;
 using Xunit;
 
+[Collection("Stand-in phone")]
 public class AndroidTests
 {
     // ids in resources.arsc of the label and icon that the test package's manifest names

@@ -45,7 +45,7 @@ namespace quameVik.AppUnion
 					Taglib.File tagFile = Taglib.File.Create(strFilePath);
 					TrackTitle = tagFile.OwnerTag.Title;
 					TimeSpan duration = GetAudioDuration(tagFile.Properties);
-					MusicDuration = (int)(duration.TotalMilliseconds / 1000d);
+					MusicDuration = (int)duration.TotalMilliseconds;
 				}
 				catch
 				{
@@ -108,7 +108,7 @@ namespace quameVik.AppUnion
 				// If this form's playlist is playing, playback is stopped before the new track is
 				// loaded.
 				if ((string)GetPlaylistName(MediaPlayer.CurrentUserPlaylist) == this.Name &&
-					PlayButton.Tag.ToString() == ResourceStrings.StringTable.GetString(63448))
+					WavePanel.ndIsPlay)
 				{
 					TogglePlayback();
 					PlayButton.Text = (string)GetLocalizedString(Language, ResourceStrings.StringTable.GetString(63460));
@@ -222,7 +222,7 @@ namespace quameVik.AppUnion
 				state = PlayButton.Tag.ToString();
 
 			// When in the playing state, a second call stops playback and resets the wave cursor.
-			if (state == ResourceStrings.StringTable.GetString(63528))
+			if (WavePanel.ndIsPlay)
 			{
 				PlayButton.Tag = ResourceStrings.StringTable.GetString(63540);
 				PlaybackTimer.Stop();

@@ -269,10 +269,9 @@ namespace quameVik.AppUnion
             this.ProgressPanel.Controls.Add(this.AddMusicButton);
             this.ProgressPanel.Location = new System.Drawing.Point(0, 34);
             this.ProgressPanel.Name = "ProgressPanel";
-            // At 28 pixels high, the panel cuts off TipLabel (y 28) and AddMusicButton (y 64),
-            // which both start at or below its bottom edge. They appear only when anchoring makes
-            // the panel taller.
-            this.ProgressPanel.Size = new System.Drawing.Size(608, 28);
+            // The panel fills MainPanel below the navigation bar, so that TipLabel (y 28) and
+            // AddMusicButton (y 64) show until a file is loaded.
+            this.ProgressPanel.Size = new System.Drawing.Size(608, 350);
             // StretchImage has no effect while tbBackgroundImage is null. The panel then shows
             // only its BackColor.
             this.ProgressPanel.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage;

@@ -11,7 +11,11 @@ using System.Windows.Forms;
 using System.Resources;
 
 
+// The iPod database library (SharePodLib) stays out of the build (README), so the lines that
+// use it are compiled only with SHAREPODLIB defined.
+#if SHAREPODLIB
 using SharePodLib;
+#endif
 using quameVik.Android;
 using quameVik.CoreFoundation;
 using quameVik.Components;
@@ -536,10 +540,12 @@ namespace quameVik.AppUnion
 			return (Version)left < (Version)right;
 		}
 
+#if SHAREPODLIB
 		internal static object GetIPodInstance(object device, bool flag)
 		{
 			return IPod.Instance((iPhoneDevice)device, flag);
 		}
+#endif
 
 		internal static Color GetRedColor()
 		{
@@ -551,6 +557,7 @@ namespace quameVik.AppUnion
 			((List<string>)list).Clear();
 		}
 
+#if SHAREPODLIB
 		/// <summary>
 		/// Removing a handler that was never attached is a no-op. Removal is needed to stop a
 		/// long-lived instance from keeping this form alive.
@@ -569,6 +576,7 @@ namespace quameVik.AppUnion
 		{
 			return ((SharePodLib.Parsers.iTunesDB.Track)track).FileSize;
 		}
+#endif
 
 		internal static int GetCutStartTime(object fragment)
 		{
@@ -614,7 +622,7 @@ namespace quameVik.AppUnion
 
 		internal static void DisposeForm(object form, bool disposing)
 		{
-			((Form)form).Dispose(disposing);
+			((RingMakerForm)form).Dispose(disposing);
 		}
 
 		/// <summary>

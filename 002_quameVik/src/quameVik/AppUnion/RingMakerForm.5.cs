@@ -562,13 +562,13 @@ namespace quameVik.AppUnion
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetNavigationPanelBackground()
         {
-            return Resources.pnl_bg_navigation;
+            return Properties.Resources.pnl_bg_navigation;
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetWhiteButtonImage()
         {
-            return Resources.u_btn_4_white;
+            return Properties.Resources.u_btn_4_white;
         }
 
         /// <summary>
@@ -612,7 +612,7 @@ namespace quameVik.AppUnion
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal static object GetFormStateBackground()
         {
-            return Resources.frm_bg_state;
+            return Properties.Resources.frm_bg_state;
         }
 
         /// <summary>

@@ -107,8 +107,8 @@ namespace quameVik.AppUnion
 			}
 			SaveFileDialog saveFileDialog = new SaveFileDialog();
 			saveFileDialog.Filter = text;
-			saveFileDialog.InitialDirectory = (string)this.GetRingtoneFolder();
-			saveFileDialog.FileName = (string)this.ReplaceIllegalNameChars(this.TrackTitle);
+			saveFileDialog.InitialDirectory = (string)GetRingtoneFolder();
+			saveFileDialog.FileName = (string)ReplaceIllegalNameChars(this.TrackTitle);
 			if (saveFileDialog.ShowDialog() == DialogResult.OK)
 			{
 				// A 0 progress tip is shown before export starts.
@@ -142,7 +142,7 @@ namespace quameVik.AppUnion
 			}
 			if (startTime > this.WavePanel.MusicLength)
 			{
-				endTime = this.WavePanel.MusicLength;
+				startTime = this.WavePanel.MusicLength;
 			}
 			if (endTime < 0)
 			{
@@ -150,7 +150,7 @@ namespace quameVik.AppUnion
 			}
 			if (startTime < 0)
 			{
-				endTime = 0;
+				startTime = 0;
 			}
 			// The flag must be raised before the panel and up-down controls are written and
 			// cleared only afterwards, or the time handlers would call back in here.
@@ -167,12 +167,12 @@ namespace quameVik.AppUnion
 			this.UpdateEndTimeControls(endTime);
 			this.isEndAdjusting = false;
 			this.CurrentFragment.CutStartTime = startTime;
-			this.SetCutEndTime(this.CurrentFragment, endTime);
+			SetCutEndTime(this.CurrentFragment, endTime);
 			// While playing, PlayOffset becomes the time left from the current play position to
 			// the cut end, both taken relative to the fragment's play start.
-			if (this.IsPlaying(this.WavePanel))
+			if (IsPlaying(this.WavePanel))
 			{
-				this.PlayOffset = this.GetCutEndTime(this.CurrentFragment) - (this.PlayStartPosition - this.CurrentFragment.MusicPalyStartTime);
+				this.PlayOffset = GetCutEndTime(this.CurrentFragment) - (this.PlayStartPosition - this.CurrentFragment.MusicPalyStartTime);
 			}
 		}
 
@@ -183,7 +183,7 @@ namespace quameVik.AppUnion
 		private void SeekPlayback(int position)
 		{
 			this.PlayStartPosition = position + this.CurrentFragment.MusicPalyStartTime;
-			this.PlayOffset = this.GetCutEndTime(this.CurrentFragment) + this.CurrentFragment.MusicPalyStartTime - (this.PlayStartPosition - this.CurrentFragment.MusicPalyStartTime);
+			this.PlayOffset = GetCutEndTime(this.CurrentFragment) - (this.PlayStartPosition - this.CurrentFragment.MusicPalyStartTime);
 			// The player takes whole seconds, so integer division drops the remainder: 65250 ms
 			// seeks to 65 s.
 			this.MediaPlayer.CurrentPosition = this.PlayStartPosition / 1000;
@@ -238,7 +238,14 @@ namespace quameVik.AppUnion
 					catch
 					{
 					}
+					// The user's paths go back on the task, and the stored copies are emptied for
+					// the next run.
+					this.ConvertTask.InputFile = this.inputFilePath;
+					this.ConvertTask.OutputFile = this.outputFilePath;
+					this.inputFilePath = string.Empty;
+					this.outputFilePath = string.Empty;
 				}
+				this.isConverted = File.Exists(this.ConvertTask.OutputFile);
 				this.BaseTips(this.isConverted, this.Language.GetString(ResourceStrings.StringTable.GetString((ushort)62952)));
 				return;
 			}

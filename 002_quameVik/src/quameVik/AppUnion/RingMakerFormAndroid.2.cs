@@ -115,7 +115,7 @@ namespace quameVik.AppUnion
 			}
 			// The button tag carries the playback state, so a second press while playing stops
 			// playback and resets the panel's play position instead of restarting.
-			if (AreStringsEqual(state, ResourceStrings.StringTable.GetString(80340)))
+			if (ringPanel.ndIsPlay)
 			{
 				playButton.Tag = ResourceStrings.StringTable.GetString(80352);
 				playbackTimer.Stop();
@@ -357,9 +357,11 @@ namespace quameVik.AppUnion
 		{
 			SetPanelEnabled(true);
 			// Handlers are detached once sync ends so a later sync does not fire them on this form
-			// again.
+			// again. The iPod library stays out of the build (README; RingMakerForm.4.cs).
+#if SHAREPODLIB
 			ipod.SyncBegin -= new EventHandler(OnSyncBegin);
 			ipod.SyncEnd -= new EventHandler(OnSyncEnd);
+#endif
 		}
 	}
 }

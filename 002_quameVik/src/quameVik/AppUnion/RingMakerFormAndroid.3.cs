@@ -314,7 +314,7 @@ namespace quameVik.AppUnion
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]
-        internal static object GetWhiteButtonImage()
+        internal static Image GetWhiteButtonImage()
         {
             return Properties.Resources.u_btn_4_white;
         }

@@ -681,7 +681,7 @@ namespace quameVik.AppUnion {
             this.pnlMusic.Controls.Add(this.selectFileButton);
             this.pnlMusic.Location = new System.Drawing.Point(0, 34);
             this.pnlMusic.Name = ResourceStrings.StringTable.GetString(76906);
-            this.pnlMusic.Size = new System.Drawing.Size(608, 28);
+            this.pnlMusic.Size = new System.Drawing.Size(608, 350);
             this.pnlMusic.SizeMode = quameVik.Components.tbPanel.tbSizeMode.StretchImage;
             this.pnlMusic.TabIndex = 32;
             SetPanelBackgroundImage(this.pnlMusic, null);

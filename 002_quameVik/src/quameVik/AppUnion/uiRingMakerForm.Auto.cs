@@ -92,7 +92,7 @@ namespace quameVik.AppUnion
 		}
 		
 		
-		internal static object GetCloseButtonImage()
+		internal static System.Drawing.Image GetCloseButtonImage()
 		{
 			return global::quameVik.AppUnion.Properties.Resources.u_btn_3_close;
 		}
@@ -213,7 +213,7 @@ namespace quameVik.AppUnion
 		}
 		
 		
-		internal static object GetMusicIconImage()
+		internal static System.Drawing.Image GetMusicIconImage()
 		{
 			return global::quameVik.AppUnion.Properties.Resources.icon_music_100;
 		}
