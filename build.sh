@@ -1,5 +1,5 @@
 #!/usr/bin/env bash
-# Builds everything: the stand-ins in stubs/, the program, the Visual Basic part and the tests.
+# Builds everything: the stand-ins in stubs/, the program, the Visual Basic part, the tests and the example.
 set -euo pipefail
 cd "$(dirname "$0")"
 if [ -x stubs/build.sh ]; then stubs/build.sh; fi

@@ -10,7 +10,6 @@ using quameVik.CoreFoundation;
 using Xunit;
 
 // The ring makers as a user drives them: load a tone, choose the cut, trim, undo, save and send.
-[Collection("Stand-in phone")]
 public class RingMakerFormTests : IDisposable
 {
     private readonly string folder = Path.Combine(Path.GetTempPath(), "ringmakerform-" + Guid.NewGuid().ToString("N"));
