@@ -98,7 +98,7 @@ namespace quameVik.AppUnion
             Text = (string)FormatWithFlag(sourceName, 80, true);
             pnlMusic.Visible = false;
             if (masterTask == null)
-                masterTask = new MediaMasterTask(ResourceStrings.StringTable.GetString(80298));
+                masterTask = new MediaMasterTask(string.Empty);
             masterTask.InputFile = filePath;
             currentFragment = new MusicFragment();
             currentFragment.MusicLength = length;
