@@ -6,6 +6,7 @@ using quameVik.Android;
 using quameVik.AppUnion;
 using quameVik.Components;
 using quameVik.CoreFoundation;
+using quameVik.Device;
 
 /// <summary>
 /// Plays the larger host program for the screens that nothing in this program opens: given a
@@ -45,7 +46,7 @@ internal static class Program
                 screen = viewer;
                 break;
             case "ringmaker":
-                RingMakerForm ringMaker = new RingMakerForm(null);
+                RingMakerForm ringMaker = new RingMakerForm(FirstiPhone());
                 ringMaker.Shown += delegate { ringMaker.LoadMusicFile(args[1]); };
                 screen = ringMaker;
                 break;
@@ -60,6 +61,24 @@ internal static class Program
         }
         Application.Run(screen);
         return 0;
+    }
+
+    // The iPhone that connects first, or null when none does within 5 s.
+    private static iPhoneDevice FirstiPhone()
+    {
+        iPhoneDevice phone = null;
+        ManualResetEvent connected = new ManualResetEvent(false);
+        MobileDeviceManager.Instance().ConnectionChanged += (sender, e) =>
+        {
+            if (e.Action == DeviceAction.kConnected && phone == null)
+            {
+                phone = e.Device;
+                connected.Set();
+            }
+        };
+        MobileDeviceManager.Instance().StartListen();
+        connected.WaitOne(5000);
+        return phone;
     }
 
     // The Android phone that adb lists first, or null when none is connected.

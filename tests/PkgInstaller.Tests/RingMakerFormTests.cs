@@ -7,9 +7,11 @@ using System.Windows.Forms;
 using quameVik.Android;
 using quameVik.AppUnion;
 using quameVik.CoreFoundation;
+using quameVik.Device;
 using Xunit;
 
 // The ring makers as a user drives them: load a tone, choose the cut, trim, undo, save and send.
+[Collection("Stand-in iPhone")]
 public class RingMakerFormTests : IDisposable
 {
     private readonly string folder = Path.Combine(Path.GetTempPath(), "ringmakerform-" + Guid.NewGuid().ToString("N"));
@@ -28,6 +30,32 @@ public class RingMakerFormTests : IDisposable
     public void Dispose()
     {
         Directory.Delete(folder, true);
+    }
+
+    [Fact]
+    public void RingMakerSavesTheDraggedCutAndSendsItToTheiPhonesRingtones()
+    {
+        string phone = Path.Combine(folder, "iphone");
+        Directory.CreateDirectory(phone);
+        iPhoneDevice device = iPhoneDeviceTests.Connect(phone);
+        try
+        {
+            using (RingMakerForm form = new RingMakerForm(device))
+            {
+                tbRingPanel panel = Load(form, MakeTone(), "WavePanel");
+                // The start marker from 0 to 2 s, the end marker from the end to 5.5 s.
+                Func<int, int> x = time => panel.Padding.Left + time * (panel.Width - panel.Padding.Horizontal) / panel.MusicLength;
+                Drag(panel, x(0), x(2000));
+                Drag(panel, x(panel.MusicLength), x(5500));
+                Click(form, "browseButton");
+            }
+            Assert.InRange(Seconds(Path.Combine(phone, "iTunes_Control", "Ringtones", "tone")), 3.4, 3.6);
+            Assert.InRange(Seconds(Folder.M4rFolder + "tone"), 3.4, 3.6);
+        }
+        finally
+        {
+            iPhoneDeviceTests.Unplug(device);
+        }
     }
 
     [Fact]
@@ -122,6 +150,13 @@ public class RingMakerFormTests : IDisposable
     private static T Get<T>(object form, string field)
     {
         return (T)form.GetType().GetField(field, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form);
+    }
+
+    private static void Drag(Control panel, int fromX, int toX)
+    {
+        foreach (string step in new[] { "OnMouseDown", "OnMouseMove", "OnMouseUp" })
+            typeof(Control).GetMethod(step, BindingFlags.NonPublic | BindingFlags.Instance).Invoke(panel,
+                new object[] { new MouseEventArgs(MouseButtons.Left, 1, step == "OnMouseDown" ? fromX : toX, 20, 0) });
     }
 
     private static void Click(object form, string button)

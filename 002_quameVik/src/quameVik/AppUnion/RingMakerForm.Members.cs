@@ -55,8 +55,6 @@ namespace quameVik.AppUnion
         // The colour of the status line when it tells of no fault.
         private Color WaveColor;
         private iPhoneDevice device;
-        // Where an iPhone keeps its ring tones, in its media folder.
-        private const string RingtoneFolderOnPhone = "/iTunes_Control/Ringtones/";
 
         /// <summary>
         /// The ring maker for the iPhone; device is the phone that the ring tone goes to, or null.
@@ -226,10 +224,13 @@ namespace quameVik.AppUnion
         {
             string name = string.IsNullOrEmpty(TrackTitle) ? Path.GetFileNameWithoutExtension(ConvertTask.InputFile) : TrackTitle;
             BaseTips(true, string.Format(Language.GetString(ResourceStrings.StringTable.GetString((ushort)62870)), 0));
-            ExportRingtone(GetRingtoneFolder() + (string)ReplaceIllegalNameChars(name));
-            if (File.Exists(ConvertTask.OutputFile))
-                BaseTips(device.CopyToPhone(ConvertTask.OutputFile, RingtoneFolderOnPhone + Path.GetFileName(ConvertTask.OutputFile)),
-                    Language.GetString(ResourceStrings.StringTable.GetString((ushort)62952)));
+            ExportRingtone((string)GetRingtoneFolder() + (string)ReplaceIllegalNameChars(name));
+            if (!File.Exists(ConvertTask.OutputFile))
+                return;
+            string folder = device.iPath.iTunesControlFolder + "Ringtones";
+            device.CheckFolderByAFC(folder);
+            BaseTips(device.CopyToPhoneByAFC(ConvertTask.OutputFile, folder + "/" + Path.GetFileName(ConvertTask.OutputFile), null),
+                Language.GetString(ResourceStrings.StringTable.GetString((ushort)62952)));
         }
 
         private string GetExtension(string path)

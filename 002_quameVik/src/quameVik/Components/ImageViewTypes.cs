@@ -69,9 +69,3 @@ namespace quameVik.Components
         MainButton = 256
     }
 }
-
-// The picture viewer imports the device layer's namespace but uses none of its types; this declares
-// it until the device layer (issue 5) is in the build.
-namespace quameVik.Device
-{
-}
