@@ -102,7 +102,7 @@ namespace quameVik.AppUnion
 			CreateButton.Enabled = false;
 			BrowseButton.Enabled = false;
 
-			// Failures while checking the player state, such as a null button tag, are swallowed.
+			// Failures while checking the player state, such as no playlist yet, are swallowed.
 			try
 			{
 				// If this form's playlist is playing, playback is stopped before the new track is

@@ -113,8 +113,8 @@ namespace quameVik.AppUnion
 			{
 				state = playButton.Tag.ToString();
 			}
-			// The button tag carries the playback state, so a second press while playing stops
-			// playback and resets the panel's play position instead of restarting.
+			// The panel's play flag carries the playback state, so a second press while playing
+			// stops playback and resets the panel's play position instead of restarting.
 			if (ringPanel.ndIsPlay)
 			{
 				playButton.Tag = ResourceStrings.StringTable.GetString(80352);
