@@ -45,7 +45,7 @@ namespace quameVik.AppUnion
 					Taglib.File tagFile = Taglib.File.Create(strFilePath);
 					TrackTitle = tagFile.OwnerTag.Title;
 					TimeSpan duration = GetAudioDuration(tagFile.Properties);
-					MusicDuration = (int)(duration.TotalMilliseconds / 1000d);
+					MusicDuration = (int)duration.TotalMilliseconds;
 				}
 				catch
 				{
@@ -102,13 +102,13 @@ namespace quameVik.AppUnion
 			CreateButton.Enabled = false;
 			BrowseButton.Enabled = false;
 
-			// Failures while checking the player state, such as a null button tag, are swallowed.
+			// Failures while checking the player state, such as no playlist yet, are swallowed.
 			try
 			{
 				// If this form's playlist is playing, playback is stopped before the new track is
 				// loaded.
 				if ((string)GetPlaylistName(MediaPlayer.CurrentUserPlaylist) == this.Name &&
-					PlayButton.Tag.ToString() == ResourceStrings.StringTable.GetString(63448))
+					WavePanel.ndIsPlay)
 				{
 					TogglePlayback();
 					PlayButton.Text = (string)GetLocalizedString(Language, ResourceStrings.StringTable.GetString(63460));
@@ -222,7 +222,7 @@ namespace quameVik.AppUnion
 				state = PlayButton.Tag.ToString();
 
 			// When in the playing state, a second call stops playback and resets the wave cursor.
-			if (state == ResourceStrings.StringTable.GetString(63528))
+			if (WavePanel.ndIsPlay)
 			{
 				PlayButton.Tag = ResourceStrings.StringTable.GetString(63540);
 				PlaybackTimer.Stop();
