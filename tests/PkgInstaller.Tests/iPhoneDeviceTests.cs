@@ -97,7 +97,7 @@ public class iPhoneDeviceTests : IDisposable
         return folder;
     }
 
-    private static iPhoneDevice Connect(string folder)
+    internal static iPhoneDevice Connect(string folder)
     {
         NSDictionary values = new NSDictionary();
         values.Add("DeviceName", "Test iPhone");
@@ -124,7 +124,7 @@ public class iPhoneDeviceTests : IDisposable
         return device;
     }
 
-    private static void Unplug(iPhoneDevice device)
+    internal static void Unplug(iPhoneDevice device)
     {
         Environment.SetEnvironmentVariable(Setting, null);
         for (int i = 0; i < 50 && device.IsConnected; i++)

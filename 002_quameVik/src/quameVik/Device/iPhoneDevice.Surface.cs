@@ -337,7 +337,7 @@ namespace quameVik.Device
         }
 
         /// <summary>Copies a local file to the media folder of the device.</summary>
-        private bool CopyToPhoneByAFC(string localPath, string devicePath, DataTransferEventHandler progressHandler)
+        internal bool CopyToPhoneByAFC(string localPath, string devicePath, DataTransferEventHandler progressHandler)
         {
             iPhoneFile file = null;
             DataTransferEventArgs args = new DataTransferEventArgs(devicePath, localPath);
