@@ -2,7 +2,7 @@ namespace PkgInstallerHost
 {
     [global::System.CodeDom.Compiler.GeneratedCodeAttribute("MyTemplate", "8.0.0.0")]
     [global::System.ComponentModel.EditorBrowsableAttribute(global::System.ComponentModel.EditorBrowsableState.Never)]
-    internal class InstallerApplication : global::Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
+    internal partial class InstallerApplication : global::Microsoft.VisualBasic.ApplicationServices.WindowsFormsApplicationBase
     {
         [global::System.Diagnostics.DebuggerHiddenAttribute()]
         [global::System.STAThreadAttribute()]
@@ -19,8 +19,8 @@ namespace PkgInstallerHost
 
         protected override bool OnStartup(global::Microsoft.VisualBasic.ApplicationServices.StartupEventArgs eventArgs)
         {
-            if ((eventArgs.CommandLine.Count > 1)
-                && eventArgs.CommandLine[1].ToLower().EndsWith(global::ErrorMessages.StringTable.GetString(0))
+            if ((eventArgs.CommandLine.Count > 0)
+                && global::quameVik.PkgInstaller.ApkInfoForm.IsApkFile(eventArgs.CommandLine[0])
                 && global::quameVik.PkgInstaller.ApkInfoForm.HasiAndroid())
             {
                 this.MainForm = new global::quameVik.PkgInstaller.ApkInfoForm();
@@ -32,18 +32,18 @@ namespace PkgInstallerHost
         {
             base.OnStartupNextInstance(eventArgs);
             // Auto-install command line argument support (for additional program instances)
-            if ((eventArgs.CommandLine.Count > 1))
+            if ((eventArgs.CommandLine.Count > 0))
             {
-                if ((eventArgs.CommandLine[1].ToLower().EndsWith(global::ErrorMessages.StringTable.GetString(12))) && global::quameVik.PkgInstaller.ApkInfoForm.HasiAndroid())
+                if (global::quameVik.PkgInstaller.ApkInfoForm.IsApkFile(eventArgs.CommandLine[0]) && global::quameVik.PkgInstaller.ApkInfoForm.HasiAndroid())
                 {
                     if ((this.MainForm is global::quameVik.PkgInstaller.ApkInfoForm))
                     {
-                        ((global::quameVik.PkgInstaller.ApkInfoForm)(this.MainForm)).ProcessAutoInstallArgs((string)(eventArgs.CommandLine[1]));
+                        ((global::quameVik.PkgInstaller.ApkInfoForm)(this.MainForm)).ProcessAutoInstallArgs((string)(eventArgs.CommandLine[0]));
                     }
                 }
                 else if ((this.MainForm is global::quameVik.PkgInstaller.PkgInfoForm))
                 {
-                    ((global::quameVik.PkgInstaller.PkgInfoForm)(this.MainForm)).ProcessAutoInstallArgs((string)(eventArgs.CommandLine[1]));
+                    ((global::quameVik.PkgInstaller.PkgInfoForm)(this.MainForm)).ProcessAutoInstallArgs((string)(eventArgs.CommandLine[0]));
                 }
             }
         }
@@ -63,7 +63,7 @@ namespace KZaJx8JLKMZFalCZkn
     [global::Microsoft.VisualBasic.HideModuleNameAttribute()]
     internal sealed partial class MyProject
     {
-        private static readonly global::KZaJx8JLKMZFalCZkn.MyProject.InstanceProvider<global::ComputerServices.ComputerService> m_ComputerObjectProvider = new global::KZaJx8JLKMZFalCZkn.MyProject.InstanceProvider<global::ComputerServices.ComputerService>();
+        private static readonly global::KZaJx8JLKMZFalCZkn.MyProject.InstanceProvider<global::Host.ApplicationComputer> m_ComputerObjectProvider = new global::KZaJx8JLKMZFalCZkn.MyProject.InstanceProvider<global::Host.ApplicationComputer>();
 
         private static readonly global::KZaJx8JLKMZFalCZkn.MyProject.InstanceProvider<global::PkgInstallerHost.InstallerApplication> m_AppObjectProvider = new global::KZaJx8JLKMZFalCZkn.MyProject.InstanceProvider<global::PkgInstallerHost.InstallerApplication>();
 
@@ -74,7 +74,7 @@ namespace KZaJx8JLKMZFalCZkn
         private static readonly global::KZaJx8JLKMZFalCZkn.MyProject.InstanceProvider<global::KZaJx8JLKMZFalCZkn.MyProject.MyWebServices> m_MyWebServicesObjectProvider = new global::KZaJx8JLKMZFalCZkn.MyProject.InstanceProvider<global::KZaJx8JLKMZFalCZkn.MyProject.MyWebServices>();
 
         [global::System.ComponentModel.Design.HelpKeywordAttribute("My.Computer")]
-        internal static global::ComputerServices.ComputerService Computer
+        internal static global::Host.ApplicationComputer Computer
         {
             [global::System.Diagnostics.DebuggerHiddenAttribute()]
             get

@@ -81,7 +81,7 @@ namespace quameVik.PkgInstaller
                 // times.
                 btnDevice1.Click -= new System.EventHandler(btnDevice_Click);
                 btnDevice1.Click += new System.EventHandler(btnDevice_Click);
-                btnDevice2.Text = Common.StringFormat(Language.GetString("MJ.PkgInstaller.StrThisInstall_0 "), formatWidth, true, true, true);
+                btnDevice2.Text = Common.StringFormat(Language.GetString("MJ.PkgInstaller.StrThisInstall_0"), formatWidth, true, true, true);
                 btnDevice2.tbToolTip = Language.GetString("MJ.PkgInstaller.StrThisInstall_0");
                 btnDevice2.Size = buttonSize;
                 btnDevice2.tbBackgroundImage = My.Resources.Resources.btn_4_blue;
@@ -163,7 +163,7 @@ namespace quameVik.PkgInstaller
 
         /// <summary>
         /// Builds a PackageInfo for the file, even when the reader fails, and appends a grid row
-        /// only for .apk and .pkg paths. Other paths still return the info without a row.
+        /// only for .ipa and .pkg paths. Other paths still return the info without a row.
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         private PackageInfo LoadPackageInfo(string packagePath)
@@ -174,7 +174,7 @@ namespace quameVik.PkgInstaller
                 info = new PackageInfo();
             }
             // An empty Identifier means the package could not be parsed. The path and file name
-            // are filled in so the row still has a label, for example "C:\a\Game.apk" becomes
+            // are filled in so the row still has a label, for example "C:\a\Game.ipa" becomes
             // "Game".
             if (info.Identifier.Length == 0)
             {
@@ -201,14 +201,14 @@ namespace quameVik.PkgInstaller
         }
 
         /// <summary>
-        /// 是否是APK包
+        /// 是否是iPhone安装包
         /// </summary>
         [MethodImpl(MethodImplOptions.NoInlining)]
         private bool IsPackageFile(string packagePath)
         {
-            // The extension test ignores case, so "APP.APK" matches. Only the file name suffix is
+            // The extension test ignores case, so "APP.IPA" matches. Only the file name suffix is
             // checked, not the contents.
-            if (packagePath.ToLower().EndsWith(".apk") || packagePath.ToLower().EndsWith(".pkg"))
+            if (packagePath.ToLower().EndsWith(".ipa") || packagePath.ToLower().EndsWith(".pkg"))
             {
                 return true;
             }
@@ -249,16 +249,13 @@ namespace quameVik.PkgInstaller
                 }
                 labIPAName1.Text = currentPackage.Name;
                 lblVersionValue1.Text = currentPackage.Version;
-                lblSizeValue.Text = currentPackage.FileSizeDisplay;
+                lblSizeValue1.Text = currentPackage.FileSizeDisplay;
                 lblTypeValue1.Text = SoftManageDB.GetInstance().Get_GenreText_by_GenreId(currentPackage.GenreId, Language.CurrentLanguage);
                 lblArtistNameValue1.Text = currentPackage.ArtistName;
-                lblByerValue.Text = currentPackage.AppleId;
-                lblDeviceTypeValue.Text = GetDeviceFamilyText(currentPackage.UIDeviceFamily);
-                lblMinOSVersionValue.Text = string.Format(Language.GetString("MJ.PkgInstaller.StrMinOS"), currentPackage.MinimumOSVersion);
+                lblByerValue1.Text = currentPackage.AppleId;
+                lblDeviceTypeValue1.Text = GetDeviceFamilyText(currentPackage.UIDeviceFamily);
+                lblMinOSVersionValue1.Text = string.Format(Language.GetString("MJ.PkgInstaller.StrMinOS"), currentPackage.MinimumOSVersion);
             }
-            // The compact panel and the detail panel share lblSizeValue, lblByerValue,
-            // lblDeviceTypeValue and lblMinOSVersionValue. These four are written again here with
-            // the same values.
             pic_iconSmall.Image = CreateIconThumbnail(currentPackage);
             labIPAName.Text = currentPackage.Name;
             lblVersionValue.Text = currentPackage.Version;
@@ -280,24 +277,17 @@ namespace quameVik.PkgInstaller
             {
                 return img;
             }
-            bool isDefaultIcon = false;
             Image source = info.iTunesArtwork;
             if (source == null)
             {
-                isDefaultIcon = true;
                 source = My.Resources.Resources.pkginstaller_icon;
             }
-            // The thumbnail is 75x75 and is stored back on the info. Artwork taken from the
-            // package is disposed after thumbnailing, so info.iTunesArtwork must not be drawn
-            // after this call. The shared resource icon is not disposed.
+            // The thumbnail is 75x75 and is stored back on the info. The artwork stays, for the
+            // detail panel draws it.
             if (source != null)
             {
-                img = source.GetThumbnailImage(new Size(75, 75));
+                img = (Image)GetThumbnailImage(source, new Size(75, 75));
                 info.AppIconOriginal = img;
-                if (!isDefaultIcon)
-                {
-                    source.Dispose();
-                }
             }
             return img;
         }

@@ -32,11 +32,11 @@ namespace quameVik.PkgInstaller
 						bool flag = true;
 						try
 						{
-							enumerator = packageGrid.Rows.GetEnumerator();
+							enumerator = ((IEnumerable)packageGrid.Rows).GetEnumerator();
 							while (enumerator.MoveNext())
 							{
 								dataGridViewRow = (DataGridViewRow)enumerator.Current;
-								flag = InstallPackageRow(dataGridViewRow, device);
+								flag &= InstallPackageRow(dataGridViewRow, device);
 							}
 						}
 						finally
@@ -99,7 +99,7 @@ namespace quameVik.PkgInstaller
 					while (pendingRows.Count > 0)
 					{
 						DataGridViewRow dataGridViewRow = pendingRows.Dequeue();
-						flag = InstallPackageRow(dataGridViewRow, device);
+						flag &= InstallPackageRow(dataGridViewRow, device);
 					}
 					if (flag)
 					{
@@ -137,7 +137,8 @@ namespace quameVik.PkgInstaller
 				currentRow = null;
 				return result;
 			}
-			string text = "";
+			// text is set only when the package does not fit the device; its words may be empty.
+			string text = null;
 			if (((string)I3YgTlcsKvWokCRyaSi(packageInfo)).Length > 0)
 			{
 				if (eqj3P5cfLCpEr2GJDeM(this, GetUiDeviceFamily(packageInfo), device))
@@ -152,8 +153,8 @@ namespace quameVik.PkgInstaller
 					text = (string)FormatString(GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(40826)), GetDeviceFamilyText(packageInfo.UIDeviceFamily));
 				}
 			}
-			tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(40990)];
-			if (text.Length > 0)
+			tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[colProgress.Index];
+			if (text != null)
 			{
 				if (progressCell.tbIsWaiting)
 				{
@@ -161,7 +162,7 @@ namespace quameVik.PkgInstaller
 				}
 				progressCell.tbInstallFailedText = text;
 				ERgf5Qce6cHT8IqMr4c(progressCell, text);
-				row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41030)].Value = qu();
+				row.Cells[colStatus.Index].Value = qu();
 				((Label)e4iQy9ieScj7vP54ihu(this)).Text = text;
 				moPwqvcMCIFFtxThwdN(e4iQy9ieScj7vP54ihu(this));
 				SetLabelText(cZKnMlic3ovoAKjaMHE(this), "");
@@ -216,7 +217,7 @@ namespace quameVik.PkgInstaller
 				break;
 			case InstallProgress.InstallSuccessed:
 				SetRowState(RowStage.InstallSuccess, null, dataGridViewRow, "");
-				dataGridViewRow.Cells[ResourceStrings.StringTable.fPWJxQAdM(41186)].Value = quameVik.PkgInstaller.My.Resources.Resources.PkgInstall_Successed;
+				dataGridViewRow.Cells[colStatus.Index].Value = quameVik.PkgInstaller.My.Resources.Resources.PkgInstall_Successed;
 				SetLabelText(lblInstallMessageRight, Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41204)));
 				SetBarPlayValue(tsUYaui4PEV3g1bOsnR(this), 100);
 				pbProgress.SendToBack();
@@ -249,8 +250,8 @@ namespace quameVik.PkgInstaller
 						break;
 					}
 					SetRowState(RowStage.InstallFailed, null, dataGridViewRow, text);
-					dataGridViewRow.Cells[ResourceStrings.StringTable.fPWJxQAdM(41624)].Value = quameVik.PkgInstaller.My.Resources.Resources.PkgInstall_installError;
-					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)dataGridViewRow.Cells[ResourceStrings.StringTable.fPWJxQAdM(41642)];
+					dataGridViewRow.Cells[colStatus.Index].Value = quameVik.PkgInstaller.My.Resources.Resources.PkgInstall_installError;
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)dataGridViewRow.Cells[colProgress.Index];
 					progressCell.tbIsWaiting = false;
 					progressCell.tbInstallFailedText = text;
 					ERgf5Qce6cHT8IqMr4c(progressCell, text);
@@ -343,13 +344,13 @@ namespace quameVik.PkgInstaller
 				break;
 			case RowStage.cancelDownloading:
 				{
-					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41764)];
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[colProgress.Index];
 					progressCell.tbIsWaiting = true;
 					break;
 				}
 			case RowStage.Install:
 				{
-					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41804)];
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[colProgress.Index];
 					if (progressCell != null)
 					{
 						progressCell.tbIsWaiting = false;
@@ -358,19 +359,19 @@ namespace quameVik.PkgInstaller
 				}
 			case RowStage.CancelInstalling:
 				{
-					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41844)];
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[colProgress.Index];
 					progressCell.tbIsWaiting = true;
 					break;
 				}
 			case RowStage.InstallSuccess:
 				{
-					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41884)];
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[colProgress.Index];
 					progressCell.tbIsWaiting = false;
 					break;
 				}
 			case RowStage.InstallFailed:
 				{
-					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41924)];
+					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[colProgress.Index];
 					if (progressCell.tbIsWaiting)
 					{
 						progressCell.tbIsWaiting = false;
@@ -386,7 +387,7 @@ namespace quameVik.PkgInstaller
 
 		private void SetRowProgress(DataGridViewRow row, int value, string text = "")
 		{
-			tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[ResourceStrings.StringTable.fPWJxQAdM(41964)];
+			tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[colProgress.Index];
 			if (progressCell != null)
 			{
 				oqyakGVG7(progressCell, value, text);

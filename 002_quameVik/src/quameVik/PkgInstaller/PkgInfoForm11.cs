@@ -280,7 +280,7 @@ namespace quameVik.PkgInstaller
 		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal static object GetEmfImage()
 		{
-			return u.ImageFormats.emf;
+			return System.Drawing.Imaging.ImageFormat.Emf;
 		}
 
 		/// <summary>
