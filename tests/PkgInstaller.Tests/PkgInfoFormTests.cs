@@ -62,11 +62,7 @@ public class PkgInfoFormTests : IDisposable
     {
         string phone = Path.Combine(root, "phone");
         Directory.CreateDirectory(phone);
-        NSDictionary values = new NSDictionary();
-        values.Add("DeviceName", "Test iPhone");
-        values.Add("UniqueDeviceID", "fedcba9876543210");
-        values.Add("ProductType", "iPhone10,1");
-        values.Add("ProductVersion", "12.4");
+        NSDictionary values = new NSDictionary { { "DeviceName", "Test iPhone" }, { "UniqueDeviceID", "fedcba9876543210" }, { "ProductType", "iPhone10,1" }, { "ProductVersion", "12.4" } };
         PropertyListParser.SaveAsXml(values, new FileInfo(Path.Combine(phone, "device.plist")));
         using (PkgInfoForm form = new PkgInfoForm())
         {
@@ -115,12 +111,7 @@ public class PkgInfoFormTests : IDisposable
         string folder = Path.Combine(root, name);
         string path = Path.Combine(root, name + ".ipa");
         File.Move(iPhoneDeviceTests.BuildPackage(Directory.CreateDirectory(folder).FullName, false), path);
-        NSDictionary info = new NSDictionary();
-        info.Add("CFBundleIdentifier", identifier);
-        info.Add("CFBundleName", name);
-        info.Add("CFBundleShortVersionString", "1.0");
-        info.Add("MinimumOSVersion", minimumOS);
-        info.Add("UIDeviceFamily", new NSArray(new NSNumber(family)));
+        NSDictionary info = new NSDictionary { { "CFBundleIdentifier", identifier }, { "CFBundleName", name }, { "CFBundleShortVersionString", "1.0" }, { "MinimumOSVersion", minimumOS }, { "UIDeviceFamily", new NSArray(new NSNumber(family)) } };
         using (ZipFile zip = new ZipFile(path))
         {
             zip.BeginUpdate();
