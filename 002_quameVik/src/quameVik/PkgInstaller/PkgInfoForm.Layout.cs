@@ -389,10 +389,10 @@ namespace quameVik.PkgInstaller
             // Panel3: the device buttons and the device search
             // 
             this.Panel3.BackColor = System.Drawing.Color.FromArgb(242, 244, 247);
-            this.Panel3.Controls.Add(this.btnOpenOniTunes);
-            this.Panel3.Controls.Add(this.flpBottom);
             this.Panel3.Controls.Add(this.pbLoadingDevice);
             this.Panel3.Controls.Add(this.lblLoadingDevice);
+            this.Panel3.Controls.Add(this.btnOpenOniTunes);
+            this.Panel3.Controls.Add(this.flpBottom);
             this.Panel3.Dock = System.Windows.Forms.DockStyle.Fill;
             this.Panel3.Margin = new System.Windows.Forms.Padding(0);
             this.Panel3.Name = "Panel3";
