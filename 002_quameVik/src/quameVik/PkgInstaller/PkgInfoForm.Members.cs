@@ -223,12 +223,13 @@ namespace quameVik.PkgInstaller
         }
 
         /// <summary>
-        /// Before the first install on a device: a jailbroken device without the system's installer
-        /// (MobileInstallation) gets the folder that installs there go through.
+        /// Before the first install on a device: a jailbroken device with neither an install helper
+        /// (ApkInfoForm.CheckAppSyncInstall) nor the system's installer (MobileInstallation) gets the
+        /// helper's folder, as ApkInfoForm.ProcessIPhoneDevice makes it.
         /// </summary>
         private void ok(iPhoneDevice device)
         {
-            if (preparedDevices.Add(device.Identifier) && device.Jailbreaked && !device.Exists("/System/Library/PrivateFrameworks/MobileInstallation.framework"))
+            if (preparedDevices.Add(device.Identifier) && device.Jailbreaked && !ApkInfoForm.CheckAppSyncInstall(device) && !device.Exists("/System/Library/PrivateFrameworks/MobileInstallation.framework"))
             {
                 device.CheckFolderByAFC(ResourceStrings.StringTable.fPWJxQAdM(11964));
             }
