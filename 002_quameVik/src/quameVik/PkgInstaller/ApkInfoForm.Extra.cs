@@ -337,7 +337,7 @@ namespace quameVik.PkgInstaller
 			return packageInfo;
 		}
 
-		private bool IsApkFile(string filepath)
+		internal static bool IsApkFile(string filepath)
 		{
 			return filepath.ToLower().EndsWith(".apk");
 		}

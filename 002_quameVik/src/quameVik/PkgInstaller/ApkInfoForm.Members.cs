@@ -111,15 +111,15 @@ namespace quameVik.PkgInstaller
 
         /// <summary>
         /// Under Mono a label lower than its line shows no text at all, and the layout's labels are
-        /// only as tall as their font; each lower label is given the height of its line.
+        /// only as tall as their font; each lower label is given the height of a line that holds a
+        /// Chinese character (the tallest the window shows).
         /// </summary>
         private static void FitLabels(Control parent)
         {
             foreach (Control control in parent.Controls)
             {
-                Label label = control as Label;
-                if (label != null && label.Height < label.PreferredHeight)
-                    label.Height = label.PreferredHeight;
+                if (control is Label)
+                    control.Height = Math.Max(control.Height, TextRenderer.MeasureText("国", control.Font).Height);
                 FitLabels(control);
             }
         }
@@ -150,16 +150,23 @@ namespace quameVik.PkgInstaller
         }
 
         /// <summary>
-        /// A package handed on by a second start of the program: it joins the list, and once an
-        /// install has run it is installed on the same phone.
+        /// A package handed on by a second start of the program: it joins the list (the window no
+        /// longer counts down to closing), and once an install has run it is installed on the same phone.
         /// </summary>
         public void ProcessAutoInstallArgs(string path)
         {
+            if (InvokeRequired)
+            {
+                Invoke(new Action<string>(ProcessAutoInstallArgs), path);
+                return;
+            }
             TimerCloseForm.Stop();
+            SetMainStatusBarText(GetMainFormInstance(), "");
             LoadPackageInfo(path);
             ShowFormByType(this, deviceGrid.Rows.Count <= 1 ? FormShowType.OneIPAInstalling : FormShowType.MultiIPAInstalling);
             if (IsApkFile(path))
                 StartRowThread();
+            Activate();
         }
 
         /// <summary>Installs one row's package on the phone, and the row says how it went.</summary>
