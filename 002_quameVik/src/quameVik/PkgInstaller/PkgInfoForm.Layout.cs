@@ -213,13 +213,13 @@ namespace quameVik.PkgInstaller
             // 
             // the detail rows: caption on the left, value on the right
             // 
-            this.PlaceDetail(this.lblVersion1, "Version", this.lblVersionValue1, 240, 41, 104, 250);
-            this.PlaceDetail(this.lblSize1, "Size", this.lblSizeValue1, 240, 62, 104, 250);
-            this.PlaceDetail(this.lblType1, "Genre", this.lblTypeValue1, 240, 83, 104, 250);
-            this.PlaceDetail(this.lblArtistName1, "Developer", this.lblArtistNameValue1, 240, 104, 104, 250);
-            this.PlaceDetail(this.lblByer1, "Apple ID", this.lblByerValue1, 240, 125, 104, 250);
-            this.PlaceDetail(this.lblDeviceType1, "Devices", this.lblDeviceTypeValue1, 240, 146, 104, 250);
-            this.PlaceDetail(this.lblMinOSVersion1, "Minimum iOS", this.lblMinOSVersionValue1, 240, 167, 104, 250);
+            this.PlaceDetail(this.lblVersion1, "版本号", this.lblVersionValue1, 240, 41, 104, 250);
+            this.PlaceDetail(this.lblSize1, "大小", this.lblSizeValue1, 240, 62, 104, 250);
+            this.PlaceDetail(this.lblType1, "激活方式", this.lblTypeValue1, 240, 83, 104, 250);
+            this.PlaceDetail(this.lblArtistName1, ResourceStrings.StringTable.fPWJxQAdM(1620), this.lblArtistNameValue1, 240, 104, 104, 250);
+            this.PlaceDetail(this.lblByer1, "开发者", this.lblByerValue1, 240, 125, 104, 250);
+            this.PlaceDetail(this.lblDeviceType1, "激活方式", this.lblDeviceTypeValue1, 240, 146, 104, 250);
+            this.PlaceDetail(this.lblMinOSVersion1, "最低系统版本", this.lblMinOSVersionValue1, 240, 167, 104, 250);
             // 
             // picStatusIcon
             // 
@@ -319,13 +319,13 @@ namespace quameVik.PkgInstaller
             // 
             // the detail rows of the selected package
             // 
-            this.PlaceDetail(this.lblVersion, "Version", this.lblVersionValue, 0, 112, 80, 110);
-            this.PlaceDetail(this.lblSize, "Size", this.lblSizeValue, 0, 134, 80, 110);
-            this.PlaceDetail(this.lblType, "Genre", this.lblTypeValue, 0, 156, 80, 110);
-            this.PlaceDetail(this.lblArtistName, "Developer", this.lblArtistNameValue, 0, 178, 80, 110);
-            this.PlaceDetail(this.lblByer, "Apple ID", this.lblByerValue, 0, 200, 80, 110);
-            this.PlaceDetail(this.lblDeviceType, "Devices", this.lblDeviceTypeValue, 0, 222, 80, 110);
-            this.PlaceDetail(this.lblMinOSVersion, "Minimum iOS", this.lblMinOSVersionValue, 0, 244, 80, 110);
+            this.PlaceDetail(this.lblVersion, ResourceStrings.StringTable.fPWJxQAdM(3760), this.lblVersionValue, 0, 112, 80, 110);
+            this.PlaceDetail(this.lblSize, ResourceStrings.StringTable.fPWJxQAdM(3640), this.lblSizeValue, 0, 134, 80, 110);
+            this.PlaceDetail(this.lblType, ResourceStrings.StringTable.fPWJxQAdM(3564), this.lblTypeValue, 0, 156, 80, 110);
+            this.PlaceDetail(this.lblArtistName, ResourceStrings.StringTable.fPWJxQAdM(3486), this.lblArtistNameValue, 0, 178, 80, 110);
+            this.PlaceDetail(this.lblByer, ResourceStrings.StringTable.fPWJxQAdM(3384), this.lblByerValue, 0, 200, 80, 110);
+            this.PlaceDetail(this.lblDeviceType, "设备类型", this.lblDeviceTypeValue, 0, 222, 80, 110);
+            this.PlaceDetail(this.lblMinOSVersion, "最低系统版本", this.lblMinOSVersionValue, 0, 244, 80, 110);
             // 
             // lblInstallDeviceInfo
             // 
@@ -433,7 +433,7 @@ namespace quameVik.PkgInstaller
             this.lblLoadingDevice.AutoSize = true;
             this.lblLoadingDevice.Location = new System.Drawing.Point(400, 15);
             this.lblLoadingDevice.Name = "lblLoadingDevice";
-            this.lblLoadingDevice.Text = "Looking for connected iOS devices";
+            this.lblLoadingDevice.Text = "搜索已连接的 iOS 设备";
             // 
             // TimerLoadingDevice
             // 
@@ -447,11 +447,11 @@ namespace quameVik.PkgInstaller
             this.ToolStripMenuItem4});
             this.menuDevice.Name = "menuDevice";
             this.ToolStripMenuItem2.Name = "ToolStripMenuItem2";
-            this.ToolStripMenuItem2.Text = "Device ID";
+            this.ToolStripMenuItem2.Text = "设备ID";
             this.ToolStripMenuItem3.Name = "ToolStripMenuItem3";
-            this.ToolStripMenuItem3.Text = "No device";
+            this.ToolStripMenuItem3.Text = "无设备";
             this.ToolStripMenuItem4.Name = "ToolStripMenuItem4";
-            this.ToolStripMenuItem4.Text = "Refresh devices";
+            this.ToolStripMenuItem4.Text = "刷新设备";
             // 
             // btn_minimize, btn_close
             // 
@@ -485,7 +485,7 @@ namespace quameVik.PkgInstaller
             this.lblHelp.LinkColor = System.Drawing.Color.White;
             this.lblHelp.Location = new System.Drawing.Point(512, 9);
             this.lblHelp.Name = "lblHelp";
-            this.lblHelp.Text = "Help";
+            this.lblHelp.Text = "帮助中心";
             this.lblHelp.Visible = false;
             this.picHelp.BackColor = System.Drawing.Color.Transparent;
             this.picHelp.BackgroundImage = global::quameVik.PkgInstaller.My.Resources.Resources.PkgInstall_Help;
