@@ -3,7 +3,7 @@
 set -uo pipefail
 cd "$(dirname "$0")"
 ./build.sh || exit 1
-runner=$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)
+runner=$(dirname "$(ls ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe)")
 out=$(mktemp -d)
 status=0
 # One X server for the whole run; -displayfd picks a free display and says when it is ready.
@@ -13,8 +13,11 @@ trap 'kill $xvfb 2>/dev/null' EXIT
 for i in $(seq 100); do [ -s "$out/display" ] && break; sleep 0.1; done
 export DISPLAY=:$(head -1 "$out/display")
 for t in PkgInstaller.Tests App.Tests; do
-    dll=tests/$t/bin/Debug/net48/$t.dll
-    MONO_IOMAP=all mono "$runner" "$dll" -noshadow -nologo -parallel none -xml "$out/$t.xml" || status=1
+    # The runner runs beside the tests, in their own domain, so that a window's thread left waiting at the
+    # end cannot hold up the unloading of a second domain, and the program's folder is the tests' folder.
+    bin=tests/$t/bin/Debug/net48
+    cp -n "$runner"/xunit.* "$bin"/
+    MONO_IOMAP=all timeout 1200 mono "$bin/xunit.console.exe" "$bin/$t.dll" -noshadow -nologo -parallel none -appdomains denied -xml "$out/$t.xml" || status=1
 done
 python3 - "$out" <<'PY'
 import glob, sys, xml.etree.ElementTree as ET

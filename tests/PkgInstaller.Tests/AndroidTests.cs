@@ -83,8 +83,18 @@ public class AndroidTests
         finally
         {
             monitor.DeviceConnected -= handler;
-            Environment.SetEnvironmentVariable("ADB_STANDIN_PHONE", null);
+            Unplug();
         }
+    }
+
+    /// <summary>
+    /// Takes the stand-in phone away and waits until the monitor has seen it go, so that the next
+    /// test's phone, which has the same serial, is seen to come.
+    /// </summary>
+    internal static void Unplug()
+    {
+        Environment.SetEnvironmentVariable("ADB_STANDIN_PHONE", null);
+        Assert.True(SpinWait.SpinUntil(() => AndroidDeviceMonitor.Instance().HasNoConnectedDevices, 10000));
     }
 
     [Fact]

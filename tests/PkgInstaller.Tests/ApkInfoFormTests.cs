@@ -22,6 +22,11 @@ public class ApkInfoFormTests
         return phone;
     }
 
+    private static bool Done(Thread thread)
+    {
+        return thread == null || (thread.ThreadState & ThreadState.Stopped) != 0;
+    }
+
     private static bool PumpUntil(Func<bool> condition)
     {
         DateTime end = DateTime.Now.AddSeconds(15);
@@ -72,12 +77,13 @@ public class ApkInfoFormTests
                 Assert.Equal(2, form.deviceGrid.Rows.Count);
                 Assert.True(PumpUntil(() => Progress(form.deviceGrid.Rows[1]).Value == 100));
                 Assert.True(File.Exists(Path.Combine(phone, "mnt", "asec", "later.apk")));
+                // the window stays until its install threads are done with it
+                Assert.True(PumpUntil(() => Done(form.installThread) && Done(form.rowThread)));
             }
         }
         finally
         {
-            Environment.SetEnvironmentVariable("ADB_STANDIN_PHONE", null);
-            Assert.True(SpinWait.SpinUntil(() => monitor.HasNoConnectedDevices, 10000));
+            AndroidTests.Unplug();
         }
     }
 
@@ -116,7 +122,7 @@ public class ApkInfoFormTests
         }
         finally
         {
-            Environment.SetEnvironmentVariable("ADB_STANDIN_PHONE", null);
+            AndroidTests.Unplug();
         }
     }
 }

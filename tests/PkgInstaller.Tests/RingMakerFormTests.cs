@@ -84,7 +84,7 @@ public class RingMakerFormTests : IDisposable
         }
         finally
         {
-            Environment.SetEnvironmentVariable("ADB_STANDIN_PHONE", null);
+            AndroidTests.Unplug();
         }
     }
 

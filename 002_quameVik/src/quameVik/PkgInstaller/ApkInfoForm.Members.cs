@@ -68,7 +68,7 @@ namespace quameVik.PkgInstaller
         private AndroidDevice currentDevice;
         private int currentDeviceIndex = -1;
         private PackageInfo currentPackage;
-        private Thread installThread, rowThread;
+        internal Thread installThread, rowThread;
         private bool processingDone, hasRowErrors, isInstalling, iosInstallPending;
         private int pendingTicks, pendingInstalls;
         private int textWidth = 20;
