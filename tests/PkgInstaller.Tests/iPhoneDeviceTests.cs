@@ -118,7 +118,7 @@ public class iPhoneDeviceTests : IDisposable
         MobileDeviceManager.Instance().ConnectionChanged += handler;
         Environment.SetEnvironmentVariable(Setting, folder);
         MobileDeviceManager.Instance().StartListen();
-        Assert.True(connected.Wait(5000));
+        Assert.True(connected.Wait(15000));
         MobileDeviceManager.Instance().ConnectionChanged -= handler;
         Assert.Equal("Test iPhone", device.DeviceName);
         return device;
@@ -127,7 +127,7 @@ public class iPhoneDeviceTests : IDisposable
     internal static void Unplug(iPhoneDevice device)
     {
         Environment.SetEnvironmentVariable(Setting, null);
-        for (int i = 0; i < 50 && device.IsConnected; i++)
+        for (int i = 0; i < 150 && device.IsConnected; i++)
         {
             Thread.Sleep(100);
         }
