@@ -1,5 +1,4 @@
 using System;
-using System.Diagnostics;
 using System.IO;
 using System.Resources;
 using Newtonsoft.Json;
@@ -74,14 +73,7 @@ namespace quameVik.CoreFoundation
         /// <summary>Opens a folder, a file or a web address with the program the system keeps for it.</summary>
         public static void OpenExplorer(string path)
         {
-            try
-            {
-                Process.Start(path);
-            }
-            catch (Exception ex)
-            {
-                LogException(ex.Message, "Common.OpenExplorer");
-            }
+            ProcessHelper.Start(path, string.Empty);
         }
 
         /// <summary>Reads an object back from a JSON file written by Serialize.</summary>
