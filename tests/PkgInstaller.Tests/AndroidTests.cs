@@ -89,11 +89,13 @@ public class AndroidTests
 
     /// <summary>
     /// Takes the stand-in phone away and waits until the monitor has seen it go, so that the next
-    /// test's phone, which has the same serial, is seen to come.
+    /// test's phone, which has the same serial, is seen to come. A listing begun before the phone went
+    /// may still find it; the monitor lists every two seconds, so after the pause the next one lists none.
     /// </summary>
     internal static void Unplug()
     {
         Environment.SetEnvironmentVariable("ADB_STANDIN_PHONE", null);
+        Thread.Sleep(3000);
         Assert.True(SpinWait.SpinUntil(() => AndroidDeviceMonitor.Instance().HasNoConnectedDevices, 10000));
     }
 
