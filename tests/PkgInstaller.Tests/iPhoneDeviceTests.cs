@@ -60,9 +60,9 @@ public class iPhoneDeviceTests : IDisposable
         Unplug(device);
         Assert.False(device.IsConnected);
 
-        // Without the setting no device connects.
+        // Without the setting no device connects (the unplugged one's own leaving may still be reported).
         bool connected = false;
-        EventHandler<ConnectionChangedEventArgs> handler = (sender, e) => connected = true;
+        EventHandler<ConnectionChangedEventArgs> handler = (sender, e) => connected |= e.Action == DeviceAction.kConnected;
         MobileDeviceManager.Instance().ConnectionChanged += handler;
         Thread.Sleep(1000);
         MobileDeviceManager.Instance().ConnectionChanged -= handler;
