@@ -1,4 +1,5 @@
 using System.Drawing;
+using static quameVik.Components.My.Resources.Resources;
 
 namespace quameVik.AppUnion.Properties
 {
@@ -8,15 +9,7 @@ namespace quameVik.AppUnion.Properties
     /// </summary>
     internal class Resources
     {
-        private static Bitmap White(int width, int height)
-        {
-            Bitmap image = new Bitmap(width, height);
-            using (Graphics g = Graphics.FromImage(image))
-                g.Clear(Color.White);
-            return image;
-        }
-
-        internal static Bitmap u_btn_4_white { get { return White(4 * 60, 27); } }
+        internal static Bitmap u_btn_4_white { get { return Blank(60, 27, 4, Color.White); } }
         internal static Bitmap u_btn_3_close { get { return new Bitmap(3 * 24, 24); } }
         internal static Bitmap btn_selectmusic_4 { get { return new Bitmap(4 * 16, 16); } }
         internal static Bitmap icon_music_100 { get { return new Bitmap(100, 100); } }

@@ -73,10 +73,16 @@ namespace quameVik.Components.My.Resources
 
         private static Bitmap Blank(int width, int height, int frames)
         {
+            return Blank(width, height, frames, Color.Gray);
+        }
+
+        /// <summary>A strip of frames of one plain colour; the other placeholder images are made by it too.</summary>
+        internal static Bitmap Blank(int width, int height, int frames, Color color)
+        {
             Bitmap image = new Bitmap(width * frames, height);
             using (Graphics g = Graphics.FromImage(image))
             {
-                g.Clear(Color.Gray);
+                g.Clear(color);
             }
             return image;
         }

@@ -1,4 +1,5 @@
 using System.Drawing;
+using static quameVik.Components.My.Resources.Resources;
 
 namespace quameVik.PkgInstaller.My.Resources
 {
@@ -30,15 +31,5 @@ namespace quameVik.PkgInstaller.My.Resources
         internal static Bitmap PkgInstall_installError { get { return Blank(16, 16, 1, Color.Red); } }
         internal static Bitmap ipaInstall_Successed_big { get { return Blank(20, 20, 1, Color.Green); } }
         internal static Bitmap ipaInstall_installError_big { get { return Blank(20, 20, 1, Color.Red); } }
-
-        private static Bitmap Blank(int width, int height, int frames, Color color)
-        {
-            Bitmap image = new Bitmap(width * frames, height);
-            using (Graphics g = Graphics.FromImage(image))
-            {
-                g.Clear(color);
-            }
-            return image;
-        }
     }
 }
