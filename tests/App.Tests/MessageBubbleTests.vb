@@ -12,6 +12,7 @@ Public Class MessageBubbleTests
             Application.DoEvents()
             Assert.Equal("Hello there", bubble.rtxtMessage.Text)
             Assert.Equal("Alice", bubble.ctrlSender.Text)
+            Assert.Contains("<b>Alice</b>", bubble.lblSenders.Text)
             Assert.NotNull(bubble.ctrlSender.BackgroundImage)
         End Using
     End Sub

@@ -52,6 +52,9 @@ public class PkgInfoFormTests : IDisposable
             Assert.Equal(SoftManageDB.GetInstance().Get_GenreText_by_GenreId("6014", form.Language.CurrentLanguage), form.lblTypeValue.Text);
             Assert.Equal("Example Ltd", form.lblArtistNameValue.Text);
             Assert.Equal("buyer@example.com", form.lblByerValue.Text);
+            // the texts of the language keys, with the package's minimum iOS put in
+            Assert.Contains("9.0", form.lblMinOSVersionValue.Text);
+            Assert.NotEqual("Package_DeviceType_4", form.lblDeviceTypeValue.Text);
             Assert.Equal("Demo", form.labIPAName1.Text);
             Assert.Equal("buyer@example.com", form.lblByerValue1.Text);
         }

@@ -1,12 +1,17 @@
 using System.Globalization;
+using System.Resources;
 
 namespace quameVik.CoreFoundation
 {
     /// <summary>
-    /// The texts of the screens by key. No language file ships, so every key is its own text.
+    /// The texts of the screens by key, from the resource table LanguageResource.resx; a key that the
+    /// table does not hold is its own text.
     /// </summary>
     public class LanguageInterface
     {
+        private static readonly ResourceManager LanguageResources =
+            new ResourceManager("quameVik.CoreFoundation.LanguageResource", typeof(LanguageInterface).Assembly);
+
         /// <summary>
         /// The name of the current user interface culture, e.g. "zh-CN".
         /// </summary>
@@ -17,7 +22,7 @@ namespace quameVik.CoreFoundation
 
         public string GetString(string key)
         {
-            return key;
+            return key == null ? null : LanguageResources.GetString(key) ?? key;
         }
 
         /// <summary>

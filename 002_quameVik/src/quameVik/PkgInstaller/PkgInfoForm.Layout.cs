@@ -544,15 +544,18 @@ namespace quameVik.PkgInstaller
             this.PerformLayout();
         }
 
-        /// <summary>A detail row: the caption at (x, y), right-aligned, and its value beside it.</summary>
+        /// <summary>
+        /// A detail row: the caption at (x, y), right-aligned, and its value beside it; both 20 pixels high, as under
+        /// Mono a label lower than a line that holds a Chinese character shows no text at all.
+        /// </summary>
         private void PlaceDetail(System.Windows.Forms.Label caption, string text, System.Windows.Forms.Label value, int x, int y, int captionWidth, int valueWidth)
         {
             caption.Location = new System.Drawing.Point(x, y);
-            caption.Size = new System.Drawing.Size(captionWidth, 16);
+            caption.Size = new System.Drawing.Size(captionWidth, 20);
             caption.Text = text;
             caption.TextAlign = System.Drawing.ContentAlignment.TopRight;
             value.Location = new System.Drawing.Point(x + captionWidth + 6, y);
-            value.Size = new System.Drawing.Size(valueWidth - 6, 16);
+            value.Size = new System.Drawing.Size(valueWidth - 6, 20);
             value.AutoEllipsis = true;
         }
 
