@@ -12,9 +12,8 @@ namespace AlbumComparers
         [MethodImpl(MethodImplOptions.NoInlining)]
         public int Compare(Track x, Track y)
         {
-            // A null album on x is treated as empty; a null album on y sorts before any non-null
-            // string, since CompareTo ranks null lowest.
-            int num = (x.Album ?? string.Empty).CompareTo((string)GetAlbumObject(y));
+            // A null album on either track is treated as empty.
+            int num = (x.Album ?? string.Empty).CompareTo((string)GetAlbumObject(y) ?? string.Empty);
             if (num != 0)
             {
                 return num;
@@ -27,7 +26,7 @@ namespace AlbumComparers
                 return num;
             }
             // Title decides only when album and track number are equal.
-            return ((string)GetTitleObject(x) ?? string.Empty).CompareTo(y.Title);
+            return ((string)GetTitleObject(x) ?? string.Empty).CompareTo(y.Title ?? string.Empty);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

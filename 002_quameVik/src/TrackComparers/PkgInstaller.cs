@@ -14,29 +14,25 @@ namespace TrackComparers
             // tracks are ordered by track number and title alone.
             if (!StringTable.vLN4BZIRx(4548))
             {
-                // Only a's fields are null-guarded. string.CompareTo places a non-null string
-                // after a null one, so a null on the b side sorts first, and a null on the a side
-                // is treated as empty.
+                // A null field on either track is treated as empty.
                 string genre = a.Genre;
                 if (genre == null)
                     genre = string.Empty;
-                result = CompareStrings(genre, b.Genre);
+                result = CompareStrings(genre, b.Genre ?? string.Empty);
                 if (result != 0)
                     return result;
 
                 object sortArtist = GetSortArtist(a);
                 if (sortArtist == null)
                     sortArtist = string.Empty;
-                // The cast and CompareTo run on a's value after the null guard; b's sort artist
-                // may still be null, which orders b first.
-                result = ((string)sortArtist).CompareTo((string)GetSortArtist(b));
+                result = ((string)sortArtist).CompareTo((string)GetSortArtist(b) ?? string.Empty);
                 if (result != 0)
                     return result;
 
                 string album = a.Album;
                 if (album == null)
                     album = string.Empty;
-                result = album.CompareTo(b.Album);
+                result = album.CompareTo(b.Album ?? string.Empty);
                 if (result != 0)
                     return result;
             }
@@ -53,7 +49,7 @@ namespace TrackComparers
                 title = string.Empty;
             // Title is the last key; two tracks that match on every key compare as 0, and their
             // relative order then depends on the sort algorithm.
-            result = CompareStrings(title, GetTitle(b));
+            result = CompareStrings(title, GetTitle(b) ?? string.Empty);
             return result;
         }
 

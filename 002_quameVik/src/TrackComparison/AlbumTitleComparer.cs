@@ -12,10 +12,9 @@ internal partial class AlbumTitleComparer : IComparer<Track>
 	[MethodImpl(MethodImplOptions.NoInlining)]
 	public int Compare(Track x, Track y)
 	{
-		// A null album on x counts as empty; a null on y sorts first, because CompareTo(null)
-		// returns 1.
+		// A null album, or title, on either track counts as empty.
 		string album = (string)GetAlbum(x) ?? string.Empty;
-		int result = album.CompareTo(y.Album);
+		int result = album.CompareTo(y.Album ?? string.Empty);
 		if (result != 0)
 		{
 			return result;
@@ -26,7 +25,7 @@ internal partial class AlbumTitleComparer : IComparer<Track>
 			return result;
 		}
 		string text = x.Title ?? string.Empty;
-		return text.CompareTo(y.Title);
+		return text.CompareTo(y.Title ?? string.Empty);
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]

@@ -17,22 +17,21 @@ internal class TrackSortComparer : IComparer<Track>
 		// decide.
 		if (!lNdFmvEWUUQNMqDL3hP.k5epZ9EuMjMSgZ7DiH7.u33WjXDLa(4240))
 		{
-			// Null fields on x count as empty; a null on y sorts first, because CompareTo(null)
-			// returns 1.
+			// Null fields on either track count as empty.
 			string genre = x.Genre ?? string.Empty;
-			result = genre.CompareTo((string)GetGenre(y));
+			result = genre.CompareTo((string)GetGenre(y) ?? string.Empty);
 			if (result != 0)
 			{
 				return result;
 			}
 			string sortArtist = (string)GetSortArtist(x) ?? string.Empty;
-			result = sortArtist.CompareTo(y.SortArtist);
+			result = sortArtist.CompareTo(y.SortArtist ?? string.Empty);
 			if (result != 0)
 			{
 				return result;
 			}
 			string album = x.Album ?? string.Empty;
-			result = album.CompareTo(y.Album);
+			result = album.CompareTo(y.Album ?? string.Empty);
 			if (result != 0)
 			{
 				return result;
@@ -45,7 +44,7 @@ internal class TrackSortComparer : IComparer<Track>
 			return result;
 		}
 		string title = x.Title ?? string.Empty;
-		return CompareStrings(title, y.Title);
+		return CompareStrings(title, y.Title ?? string.Empty);
 	}
 
 	[MethodImpl(MethodImplOptions.NoInlining)]
