@@ -14,12 +14,13 @@ namespace ArtworkTransfer {
             string path = ((quameVik.Device.iPhonePath)this._iPod.FileSystem.iPath).iTunesSDFolder;
             // FileMode.Create truncates any existing file, so the backup must be taken before this
             // runs.
-            System.IO.FileStream stream = new System.IO.FileStream(path, System.IO.FileMode.Create, System.IO.FileAccess.Write);
-            System.IO.BinaryWriter writer = new System.IO.BinaryWriter(stream);
-            // The stream is closed only on the success path; an exception in Write leaves it open.
-            this._trackList.Write(writer);
-            writer.Flush();
-            writer.Close();
+            using(System.IO.FileStream stream = new System.IO.FileStream(path, System.IO.FileMode.Create, System.IO.FileAccess.Write)) {
+                System.IO.BinaryWriter writer = new System.IO.BinaryWriter(stream);
+                // The stream is closed on every path, including when Write throws.
+                this._trackList.Write(writer);
+                writer.Flush();
+                writer.Close();
+            }
         }
     }
 }
