@@ -112,8 +112,9 @@ namespace BinaryElements
                     _data = ErrorMessages.StringTable.tiUnfoZPe(513428) + value;
                 }
 
-                // Only the byte length is recomputed here; padding keeps its previous value.
+                // The byte length and the padding are recomputed here.
                 _dataLength = _Encoding.GetBytes(_data).Length;
+                _paddingLength = (byte)((4 - _dataLength % 4) % 4);
             }
         }
 
