@@ -339,31 +339,31 @@ namespace DeviceInterop
 		/// htonl, ntohl and the short forms convert between host and network byte order for length
 		/// prefixes.
 		/// </summary>
-		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
 		public static extern int closesocket(int socket);
 
-		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
 		public static extern int send(int socket, ref uint buffer, int length, int flags);
 
-		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
 		public static extern int send(int socket, IntPtr buffer, int length, int flags);
 
-		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
 		public static extern int recv(int socket, ref uint buffer, int length, int flags);
 
-		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
 		public static extern int recv(int socket, IntPtr buffer, int length, int flags);
 
-		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
 		public static extern uint htonl(uint value);
 
-		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
 		public static extern uint ntohl(uint value);
 
-		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
 		public static extern ushort htons(ushort value);
 
-		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.Cdecl)]
+		[DllImport("Ws2_32.dll", CallingConvention = CallingConvention.StdCall)]
 		public static extern ushort ntohs(ushort value);
 
 		/// <summary>
