@@ -151,11 +151,17 @@ namespace HashDatabases
             else
             {
                 libraryWriter = new LibraryDatabaseWriter(this._iPod);
-                libraryWriter.Create_Library();
-                libraryWriter.Create_Locations();
-                // Dispose is not in a finally block, so if either Create call throws, it is
-                // skipped.
-                libraryWriter.Dispose();
+                try
+                {
+                    libraryWriter.Create_Library();
+                    libraryWriter.Create_Locations();
+                }
+                finally
+                {
+                    // Dispose is in a finally block, so it runs even if either Create call
+                    // throws.
+                    libraryWriter.Dispose();
+                }
             }
         }
 
