@@ -154,8 +154,7 @@ namespace LibraryBuilding
                 sqLiteCommand.CommandText = "INSERT INTO db_info (pid, primary_container_pid, audio_language, subtitle_language, unk316, japanese_sort_fields_enabled, unk326, num_audio_main_tracks_pre_70_8_4, num_audio_remaining_tracks)\r\n                                            VALUES(?, ?, ?, ?, ?, ?, ?, ?, ?)";
                 sqLiteCommand.Connection = this.Connection;
                 // The parameters are bound by position to the "?" placeholders in the order they
-                // are added. Only eight are added for nine columns, so every value after
-                // subtitle_language lands one column earlier than its name suggests.
+                // are added. One is added for each of the nine columns, in column order.
                 sqLiteCommand.Parameters.Add(new SQLiteParameter("pid", (object)((MusicDatabase)this.Pod.ITunesDB).ptQgT5JOL()));
                 sqLiteCommand.Parameters.Add(new SQLiteParameter("primary_container_pid", (object)this.Pod.Playlists.ypLOoBMqZ().Id));
                 sqLiteCommand.Parameters.Add(new SQLiteParameter("audio_language", (object)null));
@@ -163,6 +162,7 @@ namespace LibraryBuilding
                 sqLiteCommand.Parameters.Add(new SQLiteParameter("unk316", (object)(long)((MusicDatabase)this.Pod.ITunesDB).jNg086rS7()));
                 sqLiteCommand.Parameters.Add(new SQLiteParameter("japanese_sort_fields_enabled", (object)null));
                 sqLiteCommand.Parameters.Add(new SQLiteParameter("unk326", (object)null));
+                sqLiteCommand.Parameters.Add(new SQLiteParameter("num_audio_main_tracks_pre_70_8_4", (object)null));
                 sqLiteCommand.Parameters.Add(new SQLiteParameter("num_audio_remaining_tracks", (object)null));
                 sqLiteCommand.ExecuteNonQuery();
             }
@@ -259,7 +259,7 @@ namespace LibraryBuilding
 
         /// <summary>
         /// Parameters bind by position. The order added here (item_pid, has_video,
-        /// format_description, bitrate, sample_rate, ...) decides which column each value reaches,
+        /// channels, bitrate, format_description, ...) decides which column each value reaches,
         /// not the parameter names. Thirteen parameters are added for nine placeholders.
         /// </summary>
         protected virtual void InitCommand_AvformatInfo()
@@ -269,14 +269,14 @@ namespace LibraryBuilding
             this.AvformatCommand.Connection = this.Connection;
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("item_pid"));
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("has_video"));
-            this.AvformatCommand.Parameters.Add(new SQLiteParameter("format_description"));
-            this.AvformatCommand.Parameters.Add(new SQLiteParameter("bitrate"));
-            this.AvformatCommand.Parameters.Add(new SQLiteParameter("sample_rate"));
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("channels"));
+            this.AvformatCommand.Parameters.Add(new SQLiteParameter("bitrate"));
+            this.AvformatCommand.Parameters.Add(new SQLiteParameter("format_description"));
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("movie_flavor_id"));
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("gapless_heuristic_info"));
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("gapless_encoding_delay"));
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("gapless_encoding_drain"));
+            this.AvformatCommand.Parameters.Add(new SQLiteParameter("sample_rate"));
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("unk1"));
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("audio_fingerprint"));
             this.AvformatCommand.Parameters.Add(new SQLiteParameter("unk2"));
@@ -353,8 +353,8 @@ namespace LibraryBuilding
         }
 
         /// <summary>
-        /// Only four placeholders exist. The seven parameters bind positionally in the order added
-        /// here, so only the first four values are used.
+        /// Only four placeholders exist. The parameters bind positionally in the order added here,
+        /// so only the first four values (pid and the three artwork columns) are used.
         /// </summary>
         protected virtual void InitCommand_Artist()
         {
@@ -362,9 +362,10 @@ namespace LibraryBuilding
             this.ArtistCommand.CommandText = "INSERT INTO artist (pid, artwork_count, artwork_token, artwork_index) VALUES(?, ?, ?, ?)";
             this.ArtistCommand.Connection = this.Connection;
             this.ArtistCommand.Parameters.Add(new SQLiteParameter("pid"));
-            this.ArtistCommand.Parameters.Add(new SQLiteParameter("kind"));
             this.ArtistCommand.Parameters.Add(new SQLiteParameter("artwork_count"));
             this.ArtistCommand.Parameters.Add(new SQLiteParameter("artwork_token"));
+            this.ArtistCommand.Parameters.Add(new SQLiteParameter("artwork_index"));
+            this.ArtistCommand.Parameters.Add(new SQLiteParameter("kind"));
             this.ArtistCommand.Parameters.Add(new SQLiteParameter("name"));
             this.ArtistCommand.Parameters.Add(new SQLiteParameter("name_order"));
             this.ArtistCommand.Parameters.Add(new SQLiteParameter("sort_name"));
@@ -389,6 +390,7 @@ namespace LibraryBuilding
                 this.ArtistCommand.Parameters["kind"].Value = (int)track.MediaType;
                 this.ArtistCommand.Parameters["artwork_count"].Value = 0;
                 this.ArtistCommand.Parameters["artwork_token"].Value = 0;
+                this.ArtistCommand.Parameters["artwork_index"].Value = 0;
                 this.ArtistCommand.Parameters["name"].Value = track.Artist;
                 this.ArtistCommand.Parameters["name_order"].Value = this.GetSortOrder(this.Artists, track.Artist);
                 this.ArtistCommand.Parameters["sort_name"].Value = track.Artist;
@@ -413,8 +415,8 @@ namespace LibraryBuilding
             this.ComposerCommand.Connection = this.Connection;
             this.ComposerCommand.Parameters.Add(new SQLiteParameter("pid"));
             this.ComposerCommand.Parameters.Add(new SQLiteParameter("name"));
-            this.ComposerCommand.Parameters.Add(new SQLiteParameter("name_order"));
             this.ComposerCommand.Parameters.Add(new SQLiteParameter("sort_name"));
+            this.ComposerCommand.Parameters.Add(new SQLiteParameter("name_order"));
         }
 
         /// <summary>
@@ -444,8 +446,8 @@ namespace LibraryBuilding
         }
 
         /// <summary>
-        /// Several album columns are fixed literals in the SQL. The eleven parameters bind
-        /// positionally to the remaining eleven placeholders, in the order added here.
+        /// Several album columns are fixed literals in the SQL. The twelve parameters bind
+        /// positionally to the remaining twelve placeholders, in the order added here.
         /// </summary>
         protected virtual void InitCommand_Album()
         {
@@ -453,16 +455,17 @@ namespace LibraryBuilding
             this.AlbumCommand.CommandText = "INSERT INTO album(pid, author_pid, item_pid, artist_pid, title, title_order, sort_title, album_artist, sort_album_artist_by_album, all_compilations, compilation_or_part_of_one, description_text, description_is_plain_text, artwork_status, artwork_token, artwork_cache_id,album_kind, keep_local, keep_local_status) VALUES(?, ?, ?, ?, ?, ?, ?, ?, -1, ?,  0, 0, 0, 0, ?, ?, ?, 0, 0)";
             this.AlbumCommand.Connection = this.Connection;
             this.AlbumCommand.Parameters.Add(new SQLiteParameter("pid"));
-            this.AlbumCommand.Parameters.Add(new SQLiteParameter("album_kind"));
-            this.AlbumCommand.Parameters.Add(new SQLiteParameter("artwork_token"));
+            this.AlbumCommand.Parameters.Add(new SQLiteParameter("author_pid"));
             this.AlbumCommand.Parameters.Add(new SQLiteParameter("item_pid"));
             this.AlbumCommand.Parameters.Add(new SQLiteParameter("artist_pid"));
-            this.AlbumCommand.Parameters.Add(new SQLiteParameter("author_pid"));
             this.AlbumCommand.Parameters.Add(new SQLiteParameter("title"));
             this.AlbumCommand.Parameters.Add(new SQLiteParameter("title_order"));
-            this.AlbumCommand.Parameters.Add(new SQLiteParameter("all_compilations"));
             this.AlbumCommand.Parameters.Add(new SQLiteParameter("sort_title"));
+            this.AlbumCommand.Parameters.Add(new SQLiteParameter("album_artist"));
+            this.AlbumCommand.Parameters.Add(new SQLiteParameter("all_compilations"));
+            this.AlbumCommand.Parameters.Add(new SQLiteParameter("artwork_token"));
             this.AlbumCommand.Parameters.Add(new SQLiteParameter("artwork_cache_id"));
+            this.AlbumCommand.Parameters.Add(new SQLiteParameter("album_kind"));
         }
 
         /// <summary>
@@ -492,6 +495,7 @@ namespace LibraryBuilding
                 this.AlbumCommand.Parameters["author_pid"].Value = 0;
                 this.AlbumCommand.Parameters["title"].Value = track.Album;
                 this.AlbumCommand.Parameters["title_order"].Value = this.GetSortOrder(this.Albums, track.Album);
+                this.AlbumCommand.Parameters["album_artist"].Value = track.AlbumArtist;
                 this.AlbumCommand.Parameters["all_compilations"].Value = 0;
                 this.AlbumCommand.Parameters["sort_title"].Value = null;
                 this.AlbumCommand.Parameters["artwork_cache_id"].Value = 0;
@@ -506,7 +510,7 @@ namespace LibraryBuilding
         }
 
         /// <summary>
-        /// Twenty-three parameters are added for twenty-four placeholders, bound by position in
+        /// Twenty-four parameters are added for twenty-four placeholders, bound by position in
         /// this order.
         /// </summary>
         protected virtual void InitCommand_VedioInfo()
@@ -537,6 +541,7 @@ namespace LibraryBuilding
             this.VideoInfoCommand.Parameters.Add(new SQLiteParameter("avc_profile"));
             this.VideoInfoCommand.Parameters.Add(new SQLiteParameter("has_embedded_subtitles"));
             this.VideoInfoCommand.Parameters.Add(new SQLiteParameter("capture_mode"));
+            this.VideoInfoCommand.Parameters.Add(new SQLiteParameter("video_type"));
         }
 
         /// <summary>
@@ -571,6 +576,7 @@ namespace LibraryBuilding
                 this.VideoInfoCommand.Parameters["avc_profile"].Value = null;
                 this.VideoInfoCommand.Parameters["has_embedded_subtitles"].Value = null;
                 this.VideoInfoCommand.Parameters["capture_mode"].Value = null;
+                this.VideoInfoCommand.Parameters["video_type"].Value = null;
                 this.VideoInfoCommand.ExecuteNonQuery();
                 flag = true;
             }
@@ -592,20 +598,20 @@ namespace LibraryBuilding
             this.ContainerCommand.CommandText = "INSERT INTO container (    pid,    persistent_id,   creation_date,   type,    master_flag,    container_language,     distinguished_kind,     sort_field_type,    name, uses_description_text,  short_container_id) \r\n                                                VALUES(   ?,    ?,             ?,                  ?,  ?,  0,  -1,   0,   ?,   ?,  ?)";
             this.ContainerCommand.Connection = this.Connection;
             this.ContainerCommand.Parameters.Add(new SQLiteParameter("pid"));
-            this.ContainerCommand.Parameters.Add(new SQLiteParameter("type"));
-            this.ContainerCommand.Parameters.Add(new SQLiteParameter("creation_date"));
-            this.ContainerCommand.Parameters.Add(new SQLiteParameter("description_1_length"));
-            this.ContainerCommand.Parameters.Add(new SQLiteParameter("name"));
-            this.ContainerCommand.Parameters.Add(new SQLiteParameter("short_container_id"));
             this.ContainerCommand.Parameters.Add(new SQLiteParameter("persistent_id"));
+            this.ContainerCommand.Parameters.Add(new SQLiteParameter("creation_date"));
+            this.ContainerCommand.Parameters.Add(new SQLiteParameter("type"));
             this.ContainerCommand.Parameters.Add(new SQLiteParameter("master_flag"));
+            this.ContainerCommand.Parameters.Add(new SQLiteParameter("name"));
             this.ContainerCommand.Parameters.Add(new SQLiteParameter("uses_description_text"));
+            this.ContainerCommand.Parameters.Add(new SQLiteParameter("short_container_id"));
+            this.ContainerCommand.Parameters.Add(new SQLiteParameter("description_1_length"));
             this.ContainerCommand.Parameters.Add(new SQLiteParameter("distinguished_kind"));
             this.ContainerCommand.Parameters.Add(new SQLiteParameter("new_long_description"));
         }
 
         /// <summary>
-        /// Parameters bind positionally, so the first value added (item_pid) fills the first column
+        /// Parameters bind positionally, so the first value added (container_pid) fills the first column
         /// in the SQL (container_pid), and so on down the list.
         /// </summary>
         protected virtual void InitCommand_ItemToContainer()
@@ -613,8 +619,8 @@ namespace LibraryBuilding
             this.ItemToContainerCommand = new SQLiteCommand();
             this.ItemToContainerCommand.CommandText = "INSERT INTO item_to_container (    container_pid,     item_pid,   position,    unk74) VALUES(?, ?, ?, ?)";
             this.ItemToContainerCommand.Connection = this.Connection;
-            this.ItemToContainerCommand.Parameters.Add(new SQLiteParameter("item_pid"));
             this.ItemToContainerCommand.Parameters.Add(new SQLiteParameter("container_pid"));
+            this.ItemToContainerCommand.Parameters.Add(new SQLiteParameter("item_pid"));
             this.ItemToContainerCommand.Parameters.Add(new SQLiteParameter("position"));
             this.ItemToContainerCommand.Parameters.Add(new SQLiteParameter("shuffle_position"));
         }
