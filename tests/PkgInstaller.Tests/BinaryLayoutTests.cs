@@ -1,6 +1,7 @@
 using System.IO;
 using Groups;
 using Items;
+using Resources;
 using StreamReading;
 using Xunit;
 
@@ -23,6 +24,16 @@ public class BinaryLayoutTests
         ResourceGroup read = new ResourceGroup(stream);
         Assert.Equal(2, read.ItemCount);
         Assert.Equal(group.Items, read.Items);
+    }
+
+    [Fact]
+    public void ResourceTableWithoutFlagsWrittenBackAsItWasRead()
+    {
+        ResourceTable table = new ResourceTable(new MemoryStream(new byte[2]));
+        MemoryStream stream = new MemoryStream();
+        table.Write2(stream);
+
+        Assert.Equal(new byte[2], stream.ToArray());
     }
 
     [Fact]

@@ -56,6 +56,10 @@ namespace Resources
 		{
 			BinaryWriter writer = new BinaryWriter(stream);
 			writer.Write(Flags);
+			if (Flags == 0)
+			{
+				return;
+			}
 			writer.Write(Count);
 			WriteUInt32To(writer, Checksum);
 			// Count is written as stored, not taken from Entries.Length, so the two must agree for
