@@ -18,15 +18,14 @@ namespace SortComparers
             {
                 return 0;
             }
-            // A null sort artist on x is treated as empty; y's value passes through, and null
-            // there ranks before any string.
+            // A null sort artist on either track is treated as empty.
             string text = x.SortArtist ?? string.Empty;
-            int num = CompareStrings(text, GetSortArtistObject(y));
+            int num = CompareStrings(text, GetSortArtistObject(y) ?? string.Empty);
             if (num != 0)
             {
                 return num;
             }
-            num = (x.Album ?? string.Empty).CompareTo(y.Album);
+            num = (x.Album ?? string.Empty).CompareTo(y.Album ?? string.Empty);
             if (num != 0)
             {
                 return num;
@@ -39,7 +38,7 @@ namespace SortComparers
             }
             // Title is the last tiebreak, compared only when artist, album and track number all
             // tie.
-            return ((string)GetTitleOnly(x) ?? string.Empty).CompareTo(y.Title);
+            return ((string)GetTitleOnly(x) ?? string.Empty).CompareTo(y.Title ?? string.Empty);
         }
 
         [MethodImpl(MethodImplOptions.NoInlining)]

@@ -12,14 +12,13 @@ namespace TrackSorting
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         public int Compare(Track first, Track second)
         {
-            // A null on the first track counts as empty. String.CompareTo ranks any string above a
-            // null on the second track.
+            // A null on either track counts as empty.
             string artist = first.SortArtist;
             if (artist == null)
             {
                 artist = string.Empty;
             }
-            int result = artist.CompareTo(second.SortArtist);
+            int result = artist.CompareTo(second.SortArtist ?? string.Empty);
             if (result != 0)
             {
                 return result;
@@ -29,7 +28,7 @@ namespace TrackSorting
             {
                 album = string.Empty;
             }
-            result = album.CompareTo(second.Album);
+            result = album.CompareTo(second.Album ?? string.Empty);
             if (result != 0)
             {
                 return result;
@@ -46,7 +45,7 @@ namespace TrackSorting
             {
                 title = string.Empty;
             }
-            result = title.CompareTo(second.Title);
+            result = title.CompareTo(second.Title ?? string.Empty);
             return result;
         }
 
