@@ -42,10 +42,12 @@ public class CollectionTests
             new Person { Name = "b", Age = 1 },
             new Person { Name = "a", Age = 1 },
             new Person { Name = "a", Age = 2 },
+            new Person { Name = null, Age = 0 },
         };
 
         people.Sort(new PropertyComparer<Person>(sorts));
 
-        Assert.Equal(new[] { "a2", "a1", "b1" }, people.ConvertAll(p => p.Name + p.Age));
+        // A missing name sorts before every name.
+        Assert.Equal(new[] { "0", "a2", "a1", "b1" }, people.ConvertAll(p => p.Name + p.Age));
     }
 }

@@ -78,8 +78,8 @@ namespace Sorting
         private int seCompare(object a, object b)
         {
             int cmp = 0;
-            if (a == null) return 0;
-            if (b == null) return 0;
+            if (a == null) return b == null ? 0 : -1;
+            if (b == null) return 1;
 
             if (a is IComparable)
                 cmp = ((IComparable)a).CompareTo(b);

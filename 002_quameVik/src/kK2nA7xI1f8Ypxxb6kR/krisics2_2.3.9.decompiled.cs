@@ -83,10 +83,12 @@ namespace Sorting {
         [MethodImpl(MethodImplOptions.NoInlining)]
         private int CompareAscending(object a, object b)
         {
-            // A null on either side counts as equal, so nulls are not ordered before or after
-            // other values.
-            if (a == null || b == null) {
-                return 0;
+            // A null sorts before any other value, and two nulls are equal.
+            if (a == null) {
+                return b == null ? 0 : -1;
+            }
+            if (b == null) {
+                return 1;
             }
             // Only the left value's IComparable is used; the right value must be a type it
             // accepts, or CompareTo may throw.
