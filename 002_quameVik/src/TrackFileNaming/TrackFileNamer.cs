@@ -90,7 +90,7 @@ namespace TrackFileNaming
             while (true)
             {
                 string[] parts = new string[5];
-                parts[0] = subFolder;
+                parts[0] = baseFolder;
                 parts[1] = StringTable.fPWJxQAdM(526694);
                 parts[2] = title;
                 string suffix;
