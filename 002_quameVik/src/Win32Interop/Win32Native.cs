@@ -33,7 +33,7 @@ namespace Win32Interop
         /// pointer, a byte array or a numeric id.
         /// </summary>
         [DllImport("kernel32.dll", EntryPoint = "UpdateResource", SetLastError = true)]
-        public static extern bool UpdateResourceByName(IntPtr updateHandle, uint type, ref string name, ushort language, byte[] data, uint dataSize);
+        public static extern bool UpdateResourceByName(IntPtr updateHandle, uint type, string name, ushort language, byte[] data, uint dataSize);
 
         [DllImport("kernel32.dll", EntryPoint = "UpdateResource", CharSet = CharSet.Ansi, SetLastError = true)]
         public static extern bool UpdateResourceByPointer(IntPtr updateHandle, uint type, IntPtr name, ushort language, byte[] data, uint dataSize);
