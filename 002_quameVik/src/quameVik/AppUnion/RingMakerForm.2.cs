@@ -258,13 +258,15 @@ namespace quameVik.AppUnion
 			MediaPlayer.Play();
 
 			// While the player is still transitioning, keep pumping messages and re-seek to the
-			// cut start. The position is given in seconds, so 12500 ms becomes 12.
+			// cut start, and seek once more when it is done. The position is given in seconds, so
+			// 12500 ms becomes 12.
 			while (MediaPlayer.PlayState == WMPPlayState.wmppsTransitioning)
 			{
 				Application.DoEvents();
 				Thread.Sleep(20);
 				SetPlayerPosition(MediaPlayer, PlayStartPosition / 1000);
 			}
+			SetPlayerPosition(MediaPlayer, PlayStartPosition / 1000);
 		}
 
 		private void ExportRingtone(string strFilePath)

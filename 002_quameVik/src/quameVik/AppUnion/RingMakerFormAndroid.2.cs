@@ -151,8 +151,8 @@ namespace quameVik.AppUnion
 			player.PlaySource = PlaySource.Local;
 			PlayMedia(player);
 			// The player cannot seek while it is still transitioning, so the start position is set
-			// again on each pass; pending UI events are pumped so the window stays responsive
-			// during the wait.
+			// again on each pass and once more after the wait ends; pending UI events are pumped
+			// so the window stays responsive during the wait.
 			while (player.PlayState == WMPPlayState.wmppsTransitioning)
 			{
 				ProcessPendingEvents();
@@ -161,6 +161,7 @@ namespace quameVik.AppUnion
 				// s.
 				SetPlayerCurrentPosition(player, playStartTime / 1000);
 			}
+			SetPlayerCurrentPosition(player, playStartTime / 1000);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
@@ -304,8 +305,8 @@ namespace quameVik.AppUnion
 			try
 			{
 				// Any earlier ringtone with the same name is removed so the existence check after
-				// export only succeeds for a file written by this export; a failed delete is
-				// ignored.
+				// export only succeeds for a file written by this export; a failed delete ends
+				// the transfer.
 				if (File.Exists(ringtonePath))
 				{
 					File.Delete(ringtonePath);
@@ -313,6 +314,8 @@ namespace quameVik.AppUnion
 			}
 			catch (Exception)
 			{
+				isConverting = false;
+				return;
 			}
 			ExportRingtone(ringtonePath);
 			if (File.Exists(ringtonePath))
