@@ -181,12 +181,13 @@ namespace quameVik.CoreFoundation
         {
             try
             {
-                // Saves the whole DataSet; any failure is swallowed, so the caller never learns
-                // that the save failed.
+                // Saves the whole DataSet; any failure is logged here rather than passed to the
+                // caller.
                 Common.Serialize<DataSet>(saveJsonPath, webDataSet);
             }
-            catch
+            catch (Exception ex)
             {
+                Common.LogException(ex.ToString());
             }
         }
     }
