@@ -257,7 +257,7 @@ namespace quameVik.Device
 						item = enumerator.Current;
 						// Only pairs whose key and value are both of the expected type are moved;
 						// other entries are ignored.
-						if ((object)item.Value.GetType() == (object)TypeFromHandle(TypeResolution.TypeResolver.ResolveTypeHandle(16777221))
+						if (item.Value != null && (object)item.Value.GetType() == (object)TypeFromHandle(TypeResolution.TypeResolver.ResolveTypeHandle(16777221))
 							&& item.Key != null
 							&& (object)item.Key.GetType() == (object)Type.GetTypeFromHandle(GetTypeHandleFromToken(16777221))
 							&& item.Value != null
