@@ -302,29 +302,34 @@ namespace quameVik.Device
 				// and returns false.
 				if (pV8afqfVI(ResourceStrings.StringTable.fPWJxQAdM(418060), ref handle, false))
 				{
-					response = RuntimeHelpers.GetObjectValue(receive_message(handle));
-					if (response != null)
+					try
 					{
-						response = RuntimeHelpers.GetObjectValue(ylc8o0G6x(handle, 0));
+						response = RuntimeHelpers.GetObjectValue(receive_message(handle));
 						if (response != null)
 						{
-							if (CheckDeviceFlag(this, handle))
+							response = RuntimeHelpers.GetObjectValue(ylc8o0G6x(handle, 0));
+							if (response != null)
 							{
-								result = RunBackupOperation(handle, backupPath, backupType, handler, appPath, mobileConfigPath, RuntimeHelpers.GetObjectValue(dictOptions));
+								if (CheckDeviceFlag(this, handle))
+								{
+									result = RunBackupOperation(handle, backupPath, backupType, handler, appPath, mobileConfigPath, RuntimeHelpers.GetObjectValue(dictOptions));
+								}
 							}
-							// The handle is released whether the backup ran or the device flag
-							// check failed. It is not released if an earlier step fails or an
-							// exception is thrown.
-							dim(ref handle);
 						}
+					}
+					finally
+					{
+						// The handle is released once the service was opened, whatever the
+						// later steps did.
+						dim(ref handle);
 					}
 				}
 			}
 			catch (Exception ex)
 			{
-				// Exceptions here are swallowed without logging, unlike the other methods, and the
-				// method returns false.
+				// Exceptions here are logged and the method returns false.
 				ProjectData.SetProjectError(ex);
+				quameVik.CoreFoundation.Common.LogException(ex.ToString());
 				ProjectData.ClearProjectError();
 			}
 			return result;
