@@ -163,6 +163,7 @@ namespace quameVik.Device
 												// A cancel removes targetPath, which is the whole
 												// destination folder and not just the current file.
 												// It then stops the entry loop as well as this file.
+												deviceFile.Close();
 												DeleteFile(afcHandle, targetPath);
 												result = -2;
 												cancelled = true;
@@ -203,7 +204,7 @@ namespace quameVik.Device
 									if (deviceFile != null)
 									{
 										deviceFile.Close();
-										DeleteFile(afcHandle, targetPath);
+										DeleteFile(afcHandle, devicePath);
 									}
 									ProjectData.ClearProjectError();
 								}
@@ -559,14 +560,13 @@ namespace quameVik.Device
 								if (statusHandler != null)
 								{
 									TalkingStatusEventArgs talkingStatusEventArgs = new TalkingStatusEventArgs(status, percent, string.Empty);
-									// Cancel is checked on the freshly created args before the
-									// handler runs, so a cancel set inside the handler is not seen
-									// here.
+									// Cancel is checked after the handler runs, so a cancel set
+									// inside the handler ends the wait.
+									statusHandler(talkingStatusEventArgs);
 									if (talkingStatusEventArgs.Cancel)
 									{
 										break;
 									}
-									statusHandler(talkingStatusEventArgs);
 								}
 								// Only one exact status text ends the wait. Any other status keeps
 								// reading.
