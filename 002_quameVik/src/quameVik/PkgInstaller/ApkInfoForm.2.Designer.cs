@@ -136,7 +136,7 @@ namespace quameVik.PkgInstaller
 
 			IconImg08_Resized = (Image)GetThumbnail(IconImg08, new Size(75, 75));
 			SetAppIconOriginal(oneIPAInfo, IconImg08_Resized);
-			if (!UsesDefaultIcon)
+			if (!UsesDefaultIcon && !ReferenceEquals(IconImg08, this.pic_iconLarge.Image))
 			{
 				DisposeImage(IconImg08);
 			}
@@ -216,7 +216,7 @@ namespace quameVik.PkgInstaller
 							while (rows.MoveNext())
 							{
 								DataGridViewRow row = (DataGridViewRow)rows.Current;
-								success = this.TV8NN1kZP(row, device);
+								success = this.TV8NN1kZP(row, device) && success;
 								this.hasRowErrors = !success;
 							}
 						}
@@ -258,7 +258,10 @@ namespace quameVik.PkgInstaller
 			}
 
 			DataGridViewRow row = (DataGridViewRow)GetGridRowAt(GetGridRows(this.deviceGrid), checked(this.deviceGrid.Rows.Count - 1));
-			this.bBAJrFafuf.Enqueue(row);
+			lock (this.bBAJrFafuf)
+			{
+				this.bBAJrFafuf.Enqueue(row);
+			}
 			if (this.rowThread != null && this.rowThread.ThreadState != ThreadState.Stopped)
 			{
 				return;
@@ -282,8 +285,12 @@ namespace quameVik.PkgInstaller
 					bool success = true;
 					while (GetQueueCount(this.bBAJrFafuf) > 0)
 					{
-						DataGridViewRow row = this.bBAJrFafuf.Dequeue();
-						success = this.TV8NN1kZP(row, device);
+						DataGridViewRow row;
+						lock (this.bBAJrFafuf)
+						{
+							row = this.bBAJrFafuf.Dequeue();
+						}
+						success = this.TV8NN1kZP(row, device) && success;
 					}
 					if (success)
 					{

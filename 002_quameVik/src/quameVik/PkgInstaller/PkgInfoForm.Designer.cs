@@ -75,7 +75,10 @@ namespace quameVik.PkgInstaller
 				return;
 			}
 			DataGridViewRow dataGridViewRow = packageGrid.Rows[checked(packageGrid.Rows.Count - 1)];
-			pendingRows.Enqueue(dataGridViewRow);
+			lock (pendingRows)
+			{
+				pendingRows.Enqueue(dataGridViewRow);
+			}
 			if (workerThread2 == null || (workerThread2.ThreadState & ThreadState.Stopped) == ThreadState.Stopped)
 			{
 				workerThread2 = new Thread(new ThreadStart(InstallPendingRows));
@@ -98,7 +101,11 @@ namespace quameVik.PkgInstaller
 					bool flag = true;
 					while (pendingRows.Count > 0)
 					{
-						DataGridViewRow dataGridViewRow = pendingRows.Dequeue();
+						DataGridViewRow dataGridViewRow;
+						lock (pendingRows)
+						{
+							dataGridViewRow = pendingRows.Dequeue();
+						}
 						flag &= InstallPackageRow(dataGridViewRow, device);
 					}
 					if (flag)
