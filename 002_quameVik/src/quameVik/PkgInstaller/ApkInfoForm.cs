@@ -176,7 +176,7 @@ namespace quameVik.PkgInstaller
             string result = "";
             // "subVersion" is searched as given; every other key is searched with a prefix added
             // in front. All searches ignore case.
-            if (Operators.CompareString(b.ToLower(), "subVersion", false) == 0)
+            if (Operators.CompareString(b.ToLower(), "subversion", false) == 0)
             {
                 b = b.ToLower();
             }
