@@ -28,23 +28,28 @@ namespace quameVik.PkgInstaller
                 return;
             }
 
+            RegistryKey key = null;
             try
               {
-                  RegistryKey key = Registry.ClassesRoot.OpenSubKey(ResourceStrings.StringTable.fPWJxQAdM(37198), true);
+                  key = Registry.ClassesRoot.OpenSubKey(ResourceStrings.StringTable.fPWJxQAdM(37198), true);
                   // The key set below is created only on first run; when the key already exists
                   // none of these four keys are rewritten.
                   if ((key == null))
                   {
                       key = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(37242), RegistryKeyPermissionCheck.Default);
                       key.SetValue("", ResourceStrings.StringTable.fPWJxQAdM(37254));
+                      key.Close();
                       key = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(37278), RegistryKeyPermissionCheck.Default);
                       key.SetValue(ResourceStrings.StringTable.fPWJxQAdM(37322), new byte[]{}, RegistryValueKind.Binary);
+                      key.Close();
                       key = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(37346), RegistryKeyPermissionCheck.Default);
                       key.SetValue("", Application.ExecutablePath);
+                      key.Close();
                       key = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(37394), RegistryKeyPermissionCheck.Default);
                       key.SetValue("", ResourceStrings.StringTable.fPWJxQAdM(37432));
                   }
 
+                  key.Close();
                   try
                   {
                       key = Registry.ClassesRoot.OpenSubKey(ResourceStrings.StringTable.fPWJxQAdM(37456), true);
@@ -63,6 +68,7 @@ namespace quameVik.PkgInstaller
                       ProjectData.ClearProjectError();
                   }
 
+                  if (key != null) key.Close();
                   key = Registry.ClassesRoot.OpenSubKey(ResourceStrings.StringTable.fPWJxQAdM(37516), true);
                   if ((key != null))
                   {
@@ -82,17 +88,20 @@ namespace quameVik.PkgInstaller
                       }
                   }
                   
+                  if (key != null) key.Close();
                   key = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(37564));
                   key.SetValue("", ResourceStrings.StringTable.fPWJxQAdM(37600));
 
+                  key.Close();
                   key = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(37634));
                   key.SetValue("", string.Format(ResourceStrings.StringTable.fPWJxQAdM(37702), Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(37720))));
 
+                  key.Close();
                   key = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(37760));
                   key.SetValue("", string.Format(ResourceStrings.StringTable.fPWJxQAdM(37844), Application.ExecutablePath));
 
-                  // Only the last opened key is closed; keys opened earlier in this method are not
-                  // closed here.
+                  // Keys opened earlier in this method were closed before the next was opened; this
+                  // closes the last one.
                   key.Close();
                   // Tells the shell that associations changed so icons and menus refresh without a
                   // restart; it is sent only after every key has been written.
@@ -110,12 +119,17 @@ namespace quameVik.PkgInstaller
                   MessageBox.Show(Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(37988)) + ResourceStrings.StringTable.fPWJxQAdM(38070) + exp.Message, Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(38082)), MessageBoxButtons.OK, MessageBoxIcon.Asterisk);
                   ProjectData.ClearProjectError();
               }
+              finally
+              {
+                  if (key != null) key.Close();
+              }
         }
 
         //移除连接类型
         [MethodImpl(MethodImplOptions.NoInlining)]
         internal void CleanLegacyRegistry()
         {
+        RegistryKey key = null;
         // Every failure in this method is swallowed, so callers always carry on with registration
         // whatever happens here.
         try 
@@ -125,10 +139,10 @@ namespace quameVik.PkgInstaller
                       return;
                   }
 
-                  RegistryKey key = Registry.CurrentUser.OpenSubKey(ResourceStrings.StringTable.fPWJxQAdM(38108), true);
-                  // If the key is missing, key is null and GetValue throws; the outer catch then
-                  // skips all three cleanups silently.
-                  string temp = ((System.String)ConvertToString(key.GetValue(ResourceStrings.StringTable.fPWJxQAdM(38240))));
+                  key = Registry.CurrentUser.OpenSubKey(ResourceStrings.StringTable.fPWJxQAdM(38108), true);
+                  // If the key is missing, temp is left null and only the first cleanup is
+                  // skipped.
+                  string temp = key == null ? null : ((System.String)ConvertToString(key.GetValue(ResourceStrings.StringTable.fPWJxQAdM(38240))));
                   try
                   {
                       // A missing value gives a null temp, which throws here; the inner catch
@@ -150,6 +164,7 @@ namespace quameVik.PkgInstaller
                   {
                       // Each cleanup runs in its own try so a missing key or value in one does not
                       // stop the others.
+                      if (key != null) key.Close();
                       key = Registry.CurrentUser.OpenSubKey(ResourceStrings.StringTable.fPWJxQAdM(38294), true);
                       temp = Conversions.ToString(key.GetValue(ResourceStrings.StringTable.fPWJxQAdM(38448)));
                       if (temp.ToLower().StartsWith(ResourceStrings.StringTable.fPWJxQAdM(38464)))
@@ -166,6 +181,7 @@ namespace quameVik.PkgInstaller
 
                   try
                   {
+                      if (key != null) key.Close();
                       key = Registry.ClassesRoot.OpenSubKey(ResourceStrings.StringTable.fPWJxQAdM(38502), true);
                       temp = Conversions.ToString(key.GetValue(ResourceStrings.StringTable.fPWJxQAdM(38546)));
                       if (temp != null && temp.ToLower().StartsWith(ResourceStrings.StringTable.fPWJxQAdM(38562)))
@@ -190,6 +206,10 @@ namespace quameVik.PkgInstaller
                   ProjectData.SetProjectError(exception7);
                   Exception exp = exception7;
                   ProjectData.ClearProjectError();
+              }
+              finally
+              {
+                  if (key != null) key.Close();
               }
         }
 
@@ -249,14 +269,18 @@ namespace quameVik.PkgInstaller
                   }
 
                   //创建项(项，值)
+                  MyReg.Close();
                   MyReg = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(39030));
                   //设置默认值
                   MyReg.SetValue("", Application.ExecutablePath);
 
+                  MyReg.Close();
                   MyReg = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(39092));
                   MyReg.SetValue("", ResourceStrings.StringTable.fPWJxQAdM(39142));
+                  MyReg.Close();
                   MyReg = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(39176));
                   MyReg.SetValue("", ResourceStrings.StringTable.fPWJxQAdM(39258));
+                  MyReg.Close();
                   MyReg = Registry.ClassesRoot.CreateSubKey(ResourceStrings.StringTable.fPWJxQAdM(39274));
                   MyReg.SetValue("", string.Format(ResourceStrings.StringTable.fPWJxQAdM(39372), Application.ExecutablePath));
                   MyReg.Close();
