@@ -1,6 +1,6 @@
 using System.Collections.Generic;
 
-// ApkInfoForm.2.Designer.cs imports the namespace Android beside quameVik.Android, and this is the one
+// ApkInfoForm.Install.cs imports the namespace Android beside quameVik.Android, and this is the one
 // type of it that the file calls.
 namespace Android
 {

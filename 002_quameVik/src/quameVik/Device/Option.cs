@@ -1,4 +1,4 @@
-// The namespace that RingMakerForm.4.cs imports; no file holds a type of it.
+// The namespace that RingMakerForm.Helpers.cs imports; no file holds a type of it.
 namespace quameVik.Device.Option
 {
 }

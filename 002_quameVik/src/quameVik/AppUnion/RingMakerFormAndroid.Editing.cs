@@ -360,7 +360,7 @@ namespace quameVik.AppUnion
 		{
 			SetPanelEnabled(true);
 			// Handlers are detached once sync ends so a later sync does not fire them on this form
-			// again. The iPod library stays out of the build (README; RingMakerForm.4.cs).
+			// again. The iPod library stays out of the build (README; RingMakerForm.Helpers.cs).
 #if SHAREPODLIB
 			ipod.SyncBegin -= new EventHandler(OnSyncBegin);
 			ipod.SyncEnd -= new EventHandler(OnSyncEnd);
