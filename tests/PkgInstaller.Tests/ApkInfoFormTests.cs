@@ -100,23 +100,23 @@ public class ApkInfoFormTests
                 // one package: the large view's choice, here the phone's own memory
                 form.ProcessAutoInstallArgs(AndroidTests.MakeApk(Path.Combine(folder, "one.apk"), true));
                 form.rbInstallOnSystem.Checked = true;
-                Assert.True(form.TV8NN1kZP(form.deviceGrid.Rows[0], device));
+                Assert.True(form.InstallPackageRow(form.deviceGrid.Rows[0], device));
                 Assert.True(File.Exists(Path.Combine(phone, "data", "app", "one.apk")));
                 Assert.False(File.Exists(Path.Combine(phone, "mnt", "asec", "one.apk")));
 
                 // several packages: the grid view's choice, the SD card unless changed
                 form.ProcessAutoInstallArgs(AndroidTests.MakeApk(Path.Combine(folder, "two.apk"), true));
-                Assert.True(form.TV8NN1kZP(form.deviceGrid.Rows[1], device));
+                Assert.True(form.InstallPackageRow(form.deviceGrid.Rows[1], device));
                 Assert.True(File.Exists(Path.Combine(phone, "mnt", "asec", "two.apk")));
 
                 // a package that needs a later Android than the phone's is not installed, and its row says why not
                 DataGridViewRow row = form.deviceGrid.Rows[0];
                 ((PackageInfo)row.Tag).MinimumOSVersion = "5.0";
-                Assert.False(form.TV8NN1kZP(row, device));
+                Assert.False(form.InstallPackageRow(row, device));
                 Assert.NotEqual("", Progress(row).tbInstallFailedText);
                 Assert.False(File.Exists(Path.Combine(phone, "mnt", "asec", "one.apk")));
                 ((PackageInfo)row.Tag).MinimumOSVersion = "4.4";
-                Assert.True(form.TV8NN1kZP(row, device));
+                Assert.True(form.InstallPackageRow(row, device));
                 Assert.True(File.Exists(Path.Combine(phone, "mnt", "asec", "one.apk")));
             }
         }

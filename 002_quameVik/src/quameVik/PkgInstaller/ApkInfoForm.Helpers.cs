@@ -59,7 +59,7 @@ namespace quameVik.PkgInstaller
 
         // the install workers
         internal static void ResetDeviceView(object o_) { ((ApkInfoForm)o_).StartInstallThread(); }
-        internal static void SetLoadingState(object o_, bool value) { ((ApkInfoForm)o_).hl(value); }
+        internal static void SetLoadingState(object o_, bool value) { ((ApkInfoForm)o_).SetDeviceButtonsEnabled(value); }
         internal static void ResetInstallState(object o_)
         {
             ApkInfoForm form = (ApkInfoForm)o_;
@@ -80,7 +80,7 @@ namespace quameVik.PkgInstaller
         internal static object GetDeviceName(AndroidDevice device) { return device.DeviceName; }
         internal static object GetProductType(AndroidDevice device) { return device.ProductType; }
         internal static object GetProductVersion(AndroidDevice device) { return device.ProductVersion; }
-        internal static object w0fPHlk4DyInfstJRes(AndroidDevice device) { return device.SerialNumber; }
+        internal static object GetSerialNumber(AndroidDevice device) { return device.SerialNumber; }
         internal static object GetDeviceIdentifier(iPhoneDevice device) { return device.Identifier; }
         internal static bool IsJailbroken(iPhoneDevice device) { return device.Jailbreaked; }
         internal static void CreateDeviceDirectory(iPhoneDevice device, string path) { device.CheckFolderByAFC(path); }

@@ -207,7 +207,7 @@ namespace quameVik.PkgInstaller
 					this.currentDevice = device;
 					if (device != null && device.IsConnected)
 					{
-						this.hi();
+						this.SetRowsWaitingForInstall();
 						this.UpdateDeviceStatus(device, false);
 						bool success = true;
 						IEnumerator rows = (IEnumerator)GetItemEnumerator(this.deviceGrid.Rows);
@@ -216,7 +216,7 @@ namespace quameVik.PkgInstaller
 							while (rows.MoveNext())
 							{
 								DataGridViewRow row = (DataGridViewRow)rows.Current;
-								success = this.TV8NN1kZP(row, device) && success;
+								success = this.InstallPackageRow(row, device) && success;
 								this.hasRowErrors = !success;
 							}
 						}
@@ -230,7 +230,7 @@ namespace quameVik.PkgInstaller
 						}
 						if (success)
 						{
-							this.deviceNames.Add((string)w0fPHlk4DyInfstJRes(device));
+							this.deviceNames.Add((string)GetSerialNumber(device));
 						}
 						this.UpdateDeviceStatus(device, true);
 						this.currentDeviceIndex = -1;
@@ -244,7 +244,7 @@ namespace quameVik.PkgInstaller
 			}
 			finally
 			{
-				this.hl(true);
+				this.SetDeviceButtonsEnabled(true);
 			}
 			this.processingDone = true;
 			ResetInstallState(this);
@@ -258,9 +258,9 @@ namespace quameVik.PkgInstaller
 			}
 
 			DataGridViewRow row = (DataGridViewRow)GetGridRowAt(GetGridRows(this.deviceGrid), checked(this.deviceGrid.Rows.Count - 1));
-			lock (this.bBAJrFafuf)
+			lock (this.pendingRows)
 			{
-				this.bBAJrFafuf.Enqueue(row);
+				this.pendingRows.Enqueue(row);
 			}
 			if (this.rowThread != null && this.rowThread.ThreadState != ThreadState.Stopped)
 			{
@@ -283,18 +283,18 @@ namespace quameVik.PkgInstaller
 				{
 					this.UpdateDeviceStatus(device, false);
 					bool success = true;
-					while (GetQueueCount(this.bBAJrFafuf) > 0)
+					while (GetQueueCount(this.pendingRows) > 0)
 					{
 						DataGridViewRow row;
-						lock (this.bBAJrFafuf)
+						lock (this.pendingRows)
 						{
-							row = this.bBAJrFafuf.Dequeue();
+							row = this.pendingRows.Dequeue();
 						}
-						success = this.TV8NN1kZP(row, device) && success;
+						success = this.InstallPackageRow(row, device) && success;
 					}
 					if (success)
 					{
-						this.deviceNames.Add((string)w0fPHlk4DyInfstJRes(device));
+						this.deviceNames.Add((string)GetSerialNumber(device));
 					}
 					this.UpdateDeviceStatus(device, true);
 				}
@@ -306,7 +306,7 @@ namespace quameVik.PkgInstaller
 			}
 			finally
 			{
-				this.hl(true);
+				this.SetDeviceButtonsEnabled(true);
 			}
 			this.RefreshDeviceButtons();
 			this.currentDeviceIndex = -1;

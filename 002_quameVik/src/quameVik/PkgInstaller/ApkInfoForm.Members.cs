@@ -63,7 +63,7 @@ namespace quameVik.PkgInstaller
         internal readonly List<AndroidDevice> connectedDevices = new List<AndroidDevice>();
         private readonly Dictionary<string, bool> checkedDevices = new Dictionary<string, bool>();
         private readonly Queue<AndroidDevice> installQueue = new Queue<AndroidDevice>();
-        private readonly Queue<DataGridViewRow> bBAJrFafuf = new Queue<DataGridViewRow>();
+        private readonly Queue<DataGridViewRow> pendingRows = new Queue<DataGridViewRow>();
         private readonly List<string> deviceNames = new List<string>();
         private AndroidDevice currentDevice;
         private int currentDeviceIndex = -1;
@@ -170,7 +170,7 @@ namespace quameVik.PkgInstaller
         }
 
         /// <summary>Installs one row's package on the phone, and the row says how it went.</summary>
-        internal bool TV8NN1kZP(DataGridViewRow row, AndroidDevice device)
+        internal bool InstallPackageRow(DataGridViewRow row, AndroidDevice device)
         {
             PackageInfo package = (PackageInfo)row.Tag;
             if (package == null || package.PackagePath.Length == 0)
@@ -192,7 +192,7 @@ namespace quameVik.PkgInstaller
         }
 
         /// <summary>Every row waits for the install that starts on a phone.</summary>
-        private void hi()
+        private void SetRowsWaitingForInstall()
         {
             OnUI(() =>
             {
@@ -205,7 +205,7 @@ namespace quameVik.PkgInstaller
             });
         }
 
-        private void hl(bool enabled)
+        private void SetDeviceButtonsEnabled(bool enabled)
         {
             OnUI(() => btnDevice1.Enabled = btnDevice2.Enabled = enabled);
         }

@@ -26,9 +26,9 @@ namespace quameVik.PkgInstaller
 					currentDevice = device;
 					if (device != null && device.IsConnected)
 					{
-						ok(device);
+						PrepareDevice(device);
 						SetRowsWaitingForInstall();
-						oj(device, false);
+						ShowInstallDevice(device, false);
 						bool flag = true;
 						try
 						{
@@ -50,7 +50,7 @@ namespace quameVik.PkgInstaller
 						{
 							installedIdentifiers.Add(device.Identifier);
 						}
-						oj(device, true);
+						ShowInstallDevice(device, true);
 					}
 				}
 			}
@@ -65,7 +65,7 @@ namespace quameVik.PkgInstaller
 			}
 			isFinished = true;
 			currentRowIndex = -1;
-			My4ujXc6bofRH2tMt6E(this);
+			RefreshDeviceButtonsOf(this);
 		}
 
 		private void EnsureWorkerRunning()
@@ -96,8 +96,8 @@ namespace quameVik.PkgInstaller
 				iPhoneDevice device = currentDevice;
 				if (device != null && device.IsConnected)
 				{
-					ok(device);
-					oj(device, false);
+					PrepareDevice(device);
+					ShowInstallDevice(device, false);
 					bool flag = true;
 					while (pendingRows.Count > 0)
 					{
@@ -112,7 +112,7 @@ namespace quameVik.PkgInstaller
 					{
 						installedIdentifiers.Add(device.Identifier);
 					}
-					oj(device, true);
+					ShowInstallDevice(device, true);
 				}
 			}
 			catch (Exception ex)
@@ -146,13 +146,13 @@ namespace quameVik.PkgInstaller
 			}
 			// text is set only when the package does not fit the device; its words may be empty.
 			string text = null;
-			if (((string)I3YgTlcsKvWokCRyaSi(packageInfo)).Length > 0)
+			if (((string)GetIdentifier(packageInfo)).Length > 0)
 			{
-				if (eqj3P5cfLCpEr2GJDeM(this, GetUiDeviceFamily(packageInfo), device))
+				if (IsDeviceSupported(this, GetUiDeviceFamily(packageInfo), device))
 				{
-					if (Conversions.ToBoolean(Operators.NotObject(Yp80pbkAk((string)GqFgCncqFgNxjo8xEdS(packageInfo), device))))
+					if (Conversions.ToBoolean(Operators.NotObject(CheckMinimumVersion((string)GetMinimumOSVersion(packageInfo), device))))
 					{
-						text = string.Format(Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(40906)), GqFgCncqFgNxjo8xEdS(packageInfo));
+						text = string.Format(Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(40906)), GetMinimumOSVersion(packageInfo));
 					}
 				}
 				else
@@ -168,18 +168,18 @@ namespace quameVik.PkgInstaller
 					progressCell.tbIsWaiting = false;
 				}
 				progressCell.tbInstallFailedText = text;
-				ERgf5Qce6cHT8IqMr4c(progressCell, text);
-				row.Cells[colStatus.Index].Value = qu();
-				((Label)e4iQy9ieScj7vP54ihu(this)).Text = text;
-				moPwqvcMCIFFtxThwdN(e4iQy9ieScj7vP54ihu(this));
-				SetLabelText(cZKnMlic3ovoAKjaMHE(this), "");
+				SetToolTipText(progressCell, text);
+				row.Cells[colStatus.Index].Value = GetInstallErrorImage();
+				((Label)GetInstallDeviceInfo1Label(this)).Text = text;
+				BringControlToFront(GetInstallDeviceInfo1Label(this));
+				SetLabelText(GetInstallMessageLabel(this), "");
 				isInstalling = false;
 				currentRow = null;
 				return false;
 			}
-			Tf2hpKQ3S(device, packageInfo);
-			ERgf5Qce6cHT8IqMr4c(progressCell, "");
-			if (!r2V2a4cb6OakNNZgDqC(device, qv(packageInfo), new InstallApplicationEventHandler(OnInstallApplicationProgress), new DataTransferEventHandler(OnDataTransferProgress), null, null, SBI0MFc4M6mSTVDPLD9(packageInfo) != CrakedInfo.Craked))
+			ShowInstallingPackage(device, packageInfo);
+			SetToolTipText(progressCell, "");
+			if (!InstallOnDevice(device, GetPackagePath(packageInfo), new InstallApplicationEventHandler(OnInstallApplicationProgress), new DataTransferEventHandler(OnDataTransferProgress), null, null, GetCrakedInfo(packageInfo) != CrakedInfo.Craked))
 			{
 				result = false;
 			}
@@ -209,24 +209,24 @@ namespace quameVik.PkgInstaller
 			case InstallProgress.CheckCPUArchitecture:
 				SetRowState(RowStage.cancelDownloading, null, dataGridViewRow, "");
 				lblInstallMessageRight.Text = Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41048));
-				qw(pbProgress);
+				HidePicture(pbProgress);
 				break;
 			case InstallProgress.CopyApp:
 				SetRowState(RowStage.Install, null, dataGridViewRow, "");
-				((Label)cZKnMlic3ovoAKjaMHE(this)).Text = (string)GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(41100));
+				((Label)GetInstallMessageLabel(this)).Text = (string)GetLocalizedString(Language, ResourceStrings.StringTable.fPWJxQAdM(41100));
 				((Control)GetProgressBar(this)).SendToBack();
 				break;
 			case InstallProgress.VerifyApp:
 				SetRowState(RowStage.CancelInstalling, null, dataGridViewRow, "");
 				SetLabelText(lblInstallMessageRight, Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41144)));
-				qx(pbProgress);
-				moPwqvcMCIFFtxThwdN(pbProgress);
+				ShowPicture(pbProgress);
+				BringControlToFront(pbProgress);
 				break;
 			case InstallProgress.InstallSuccessed:
 				SetRowState(RowStage.InstallSuccess, null, dataGridViewRow, "");
 				dataGridViewRow.Cells[colStatus.Index].Value = quameVik.PkgInstaller.My.Resources.Resources.PkgInstall_Successed;
 				SetLabelText(lblInstallMessageRight, Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41204)));
-				SetBarPlayValue(tsUYaui4PEV3g1bOsnR(this), 100);
+				SetBarPlayValue(GetPackageProgressBar(this), 100);
 				pbProgress.SendToBack();
 				currentRow = null;
 				break;
@@ -234,7 +234,7 @@ namespace quameVik.PkgInstaller
 				{
 					isInstalling = false;
 					string text = (string)ConcatTwoStrings(Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41254)), Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41318)));
-					long errorCode = EmC3a4cotduJhSaG7l9(e);
+					long errorCode = GetErrorCode(e);
 					switch (errorCode)
 					{
 					case -1061010L:
@@ -253,7 +253,7 @@ namespace quameVik.PkgInstaller
 						text = (string)ConcatTwoStrings(text, Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(41360)));
 						break;
 					default:
-						text = string.Concat(text, (string)SMPA6tcZ1BtElT5hOUG(e));
+						text = string.Concat(text, (string)GetErrorMessage(e));
 						break;
 					}
 					SetRowState(RowStage.InstallFailed, null, dataGridViewRow, text);
@@ -261,11 +261,11 @@ namespace quameVik.PkgInstaller
 					tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)dataGridViewRow.Cells[colProgress.Index];
 					progressCell.tbIsWaiting = false;
 					progressCell.tbInstallFailedText = text;
-					ERgf5Qce6cHT8IqMr4c(progressCell, text);
+					SetToolTipText(progressCell, text);
 					SetLabelText(lblInstallDeviceInfo1, text);
-					((Label)cZKnMlic3ovoAKjaMHE(this)).Text = "";
-					((PictureBox)rNiXXmilvoHcBUCwHDn(this)).Image = (global::System.Drawing.Image)quameVik.PkgInstaller.My.Resources.Resources.ipaInstall_installError_big;
-					qw(pbProgress);
+					((Label)GetInstallMessageLabel(this)).Text = "";
+					((PictureBox)GetStatusIcon(this)).Image = (global::System.Drawing.Image)quameVik.PkgInstaller.My.Resources.Resources.ipaInstall_installError_big;
+					HidePicture(pbProgress);
 					currentRow = null;
 					break;
 				}
@@ -320,7 +320,7 @@ namespace quameVik.PkgInstaller
 			}
 			else if (e.FileSize != 0L)
 			{
-				percent = checked((int)(gc58ndcm0pMhVnunaCh(e) * 100L / AJlSJJc5xQSsm493Rve(e)));
+				percent = checked((int)(GetTransferredSize(e) * 100L / GetFileSize(e)));
 			}
 			else
 			{
@@ -330,7 +330,7 @@ namespace quameVik.PkgInstaller
 			{
 				SetRowProgress(dataGridViewRow, percent, "");
 				lastProgressPercent = percent;
-				SetBarPlayValue(tsUYaui4PEV3g1bOsnR(this), percent);
+				SetBarPlayValue(GetPackageProgressBar(this), percent);
 			}
 			if (percent >= 100)
 			{
@@ -397,7 +397,7 @@ namespace quameVik.PkgInstaller
 			tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[colProgress.Index];
 			if (progressCell != null)
 			{
-				oqyakGVG7(progressCell, value, text);
+				UpdateProgressCell(progressCell, value, text);
 			}
 		}
 	}

@@ -215,9 +215,9 @@ namespace quameVik.PkgInstaller
                 {
                     row.Cells[colStatus.Index].Value = My.Resources.Resources.PkgInstall_InstallWaiting;
                     tbDataGridViewProgressCell progressCell = (tbDataGridViewProgressCell)row.Cells[colProgress.Index];
-                    oqyakGVG7(progressCell, -1, "");
+                    UpdateProgressCell(progressCell, -1, "");
                     progressCell.tbInstallFailedText = "";
-                    ERgf5Qce6cHT8IqMr4c(progressCell, "");
+                    SetToolTipText(progressCell, "");
                 }
             });
         }
@@ -227,7 +227,7 @@ namespace quameVik.PkgInstaller
         /// (ApkInfoForm.CheckAppSyncInstall) nor the system's installer (MobileInstallation) gets the
         /// helper's folder, as ApkInfoForm.ProcessIPhoneDevice makes it.
         /// </summary>
-        private void ok(iPhoneDevice device)
+        private void PrepareDevice(iPhoneDevice device)
         {
             if (preparedDevices.Add(device.Identifier) && device.Jailbreaked && !ApkInfoForm.CheckAppSyncInstall(device) && !device.Exists("/System/Library/PrivateFrameworks/MobileInstallation.framework"))
             {
@@ -236,7 +236,7 @@ namespace quameVik.PkgInstaller
         }
 
         /// <summary>The device the packages go onto; once finished, whether every package went on.</summary>
-        private void oj(iPhoneDevice device, bool finished)
+        private void ShowInstallDevice(iPhoneDevice device, bool finished)
         {
             OnWindowThread(() =>
             {
@@ -246,53 +246,53 @@ namespace quameVik.PkgInstaller
         }
 
         /// <summary>The package about to go onto the device: its details on top.</summary>
-        private void Tf2hpKQ3S(iPhoneDevice device, PackageInfo package)
+        private void ShowInstallingPackage(iPhoneDevice device, PackageInfo package)
         {
             OnWindowThread(() => ShowPackageInfo(package));
         }
 
-        private static void My4ujXc6bofRH2tMt6E(PkgInfoForm form)
+        private static void RefreshDeviceButtonsOf(PkgInfoForm form)
         {
             form.RefreshDeviceButtons();
         }
 
         /// <summary>An iPad app needs an iPad; an iPhone app runs on an iPhone, an iPod touch and an iPad.</summary>
-        private static bool eqj3P5cfLCpEr2GJDeM(PkgInfoForm form, UIDeviceFamily family, iPhoneDevice device)
+        private static bool IsDeviceSupported(PkgInfoForm form, UIDeviceFamily family, iPhoneDevice device)
         {
             return family != UIDeviceFamily.iPad || device.ProductType.StartsWith("iPad", StringComparison.OrdinalIgnoreCase);
         }
 
         /// <summary>Whether the device's system is at least the package's minimum (either one unknown passes).</summary>
-        private static object Yp80pbkAk(string minimumVersion, iPhoneDevice device)
+        private static object CheckMinimumVersion(string minimumVersion, iPhoneDevice device)
         {
             return minimumVersion.Length == 0 || device.ProductVersion.Length == 0 || VersionCompare.CompareVersion(minimumVersion, device.ProductVersion) == device.ProductVersion;
         }
 
-        private static object I3YgTlcsKvWokCRyaSi(PackageInfo package) { return package.Identifier; }
-        private static object GqFgCncqFgNxjo8xEdS(PackageInfo package) { return package.MinimumOSVersion; }
-        private static string qv(PackageInfo package) { return package.PackagePath; }
-        private static CrakedInfo SBI0MFc4M6mSTVDPLD9(PackageInfo package) { return package.CrakedInfo; }
-        private static object qu() { return My.Resources.Resources.PkgInstall_installError; }
-        private static void ERgf5Qce6cHT8IqMr4c(tbDataGridViewProgressCell cell, string text) { cell.ToolTipText = text; }
-        private static object e4iQy9ieScj7vP54ihu(PkgInfoForm form) { return form.lblInstallDeviceInfo1; }
-        private static object cZKnMlic3ovoAKjaMHE(PkgInfoForm form) { return form.lblInstallMessageRight; }
-        private static object rNiXXmilvoHcBUCwHDn(PkgInfoForm form) { return form.picStatusIcon; }
-        private static object tsUYaui4PEV3g1bOsnR(PkgInfoForm form) { return form.pbOneIPAProcess; }
-        private static void moPwqvcMCIFFtxThwdN(object control) { ((Control)control).BringToFront(); }
-        private static void qw(PictureBox picture) { picture.Visible = false; }
-        private static void qx(PictureBox picture) { picture.Visible = true; }
-        private static long EmC3a4cotduJhSaG7l9(InstallApplicationEventArgs e) { return e.ErrorCode; }
-        private static object SMPA6tcZ1BtElT5hOUG(InstallApplicationEventArgs e) { return e.ErrorMsg; }
-        private static long gc58ndcm0pMhVnunaCh(DataTransferEventArgs e) { return e.TransSize; }
-        private static long AJlSJJc5xQSsm493Rve(DataTransferEventArgs e) { return e.FileSize; }
+        private static object GetIdentifier(PackageInfo package) { return package.Identifier; }
+        private static object GetMinimumOSVersion(PackageInfo package) { return package.MinimumOSVersion; }
+        private static string GetPackagePath(PackageInfo package) { return package.PackagePath; }
+        private static CrakedInfo GetCrakedInfo(PackageInfo package) { return package.CrakedInfo; }
+        private static object GetInstallErrorImage() { return My.Resources.Resources.PkgInstall_installError; }
+        private static void SetToolTipText(tbDataGridViewProgressCell cell, string text) { cell.ToolTipText = text; }
+        private static object GetInstallDeviceInfo1Label(PkgInfoForm form) { return form.lblInstallDeviceInfo1; }
+        private static object GetInstallMessageLabel(PkgInfoForm form) { return form.lblInstallMessageRight; }
+        private static object GetStatusIcon(PkgInfoForm form) { return form.picStatusIcon; }
+        private static object GetPackageProgressBar(PkgInfoForm form) { return form.pbOneIPAProcess; }
+        private static void BringControlToFront(object control) { ((Control)control).BringToFront(); }
+        private static void HidePicture(PictureBox picture) { picture.Visible = false; }
+        private static void ShowPicture(PictureBox picture) { picture.Visible = true; }
+        private static long GetErrorCode(InstallApplicationEventArgs e) { return e.ErrorCode; }
+        private static object GetErrorMessage(InstallApplicationEventArgs e) { return e.ErrorMsg; }
+        private static long GetTransferredSize(DataTransferEventArgs e) { return e.TransSize; }
+        private static long GetFileSize(DataTransferEventArgs e) { return e.FileSize; }
 
-        private static bool r2V2a4cb6OakNNZgDqC(iPhoneDevice device, string packagePath, InstallApplicationEventHandler installHandler, DataTransferEventHandler transferHandler, object packageInfo, object extractFolder, bool withMetadata)
+        private static bool InstallOnDevice(iPhoneDevice device, string packagePath, InstallApplicationEventHandler installHandler, DataTransferEventHandler transferHandler, object packageInfo, object extractFolder, bool withMetadata)
         {
             return device.InstallApplication(packagePath, installHandler, transferHandler, (PackageInfo)packageInfo, (string)extractFolder, withMetadata);
         }
 
         /// <summary>A progress of -1 and up is shown (-1: none); a text, when given, is the row's failure.</summary>
-        private static void oqyakGVG7(tbDataGridViewProgressCell cell, int value, string text)
+        private static void UpdateProgressCell(tbDataGridViewProgressCell cell, int value, string text)
         {
             if (value >= -1) cell.Value = value;
             if (text.Length > 0) cell.tbInstallFailedText = text;
