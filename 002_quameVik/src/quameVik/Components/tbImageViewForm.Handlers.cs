@@ -31,13 +31,13 @@ namespace quameVik.Components
 			ZoomInButton.tbToolTip = Language.GetString(StringTable.GetString(108546));
 			UpdateButtonText(ZoomOutButton, GetLanguageText(Language, StringTable.GetString(108598)));
 			UpdateButtonText(ScreenshotButton, Language.GetString(StringTable.GetString(108652)));
-			usv3jtte6Y.tbToolTip = Language.GetString(StringTable.GetString(108706));
+			LightButton.tbToolTip = Language.GetString(StringTable.GetString(108706));
 			// Only Simplified Chinese uses its own string; other languages fill a format string
 			// with an extra resource value.
 			SinaShareButton.tbToolTip = (string)ToText(ChooseValue(Folder.LangType == LanguageType.zh_CN, GetLanguageText(Language, StringTable.GetString(108786)), string.Format(Language.GetString(StringTable.GetString(108832)), StringTable.GetString(108874))));
 			UpdateButtonText(MicroblogButton, Conversions.ToString(Interaction.IIf(GetLanguageType() == LanguageType.zh_CN, Language.GetString(StringTable.GetString(108894)), FormatText(Language.GetString(StringTable.GetString(108952)), StringTable.GetString(108994)))));
 			UpdateButtonText(ShareButton, Conversions.ToString(Interaction.IIf(GetLanguageType() == LanguageType.zh_CN, Language.GetString(StringTable.GetString(109012)), string.Format(Language.GetString(StringTable.GetString(109058)), StringTable.GetString(109100)))));
-			UpdateButtonText(gUP3AshmKW, Conversions.ToString(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, Language.GetString(StringTable.GetString(109120)), string.Format(Language.GetString(StringTable.GetString(109178)), StringTable.GetString(109220)))));
+			UpdateButtonText(MicroblogShareButton, Conversions.ToString(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, Language.GetString(StringTable.GetString(109120)), string.Format(Language.GetString(StringTable.GetString(109178)), StringTable.GetString(109220)))));
 			rotateTooltip = (string)CombineText(GetLanguageText(Language, StringTable.GetString(109238)), Language.GetString(StringTable.GetString(109316)));
 			zoomTooltip = Language.GetString(StringTable.GetString(109358));
 			ShareSecondaryButton.tbToolTip = Language.GetString(StringTable.GetString(109444));

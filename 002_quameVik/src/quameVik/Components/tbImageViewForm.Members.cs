@@ -32,7 +32,7 @@ namespace quameVik.Components
         internal tbToolBarButton ShareSecondaryButton;
         internal tbToolBarButton SinaShareButton;
         internal tbToolBarButton MicroblogButton;
-        internal tbToolBarButton usv3jtte6Y;
+        internal tbToolBarButton LightButton;
         internal tbToolBarButton InfoButton;
         internal tbToolBarButton StatusButton;
         internal tbToolBarButton CloseButton;
@@ -47,12 +47,12 @@ namespace quameVik.Components
         internal tbToolBarButton ZoomInButton;
         internal tbToolBarButton ZoomOutButton;
         internal tbToolBarButton ShareButton;
-        internal tbToolBarButton gUP3AshmKW;
+        internal tbToolBarButton MicroblogShareButton;
         internal tbToolBarButton UploadButton;
         private Cursor HandCursor;
-        private Cursor TEf3eudrss;
-        private Image vph3Ntmov2;
-        private Image jx03R4SqlK;
+        private Cursor DraggingCursor;
+        private Image PrevArrowImage;
+        private Image NextArrowImage;
 
         private string SaveMessage = string.Empty;
         private string StatusFormat = string.Empty;
@@ -109,7 +109,7 @@ namespace quameVik.Components
             AddScreenshotButton(ShareSecondaryButton, ToolBarButtonType.Rotate);
             AddScreenshotButton(SinaShareButton, ToolBarButtonType.Share);
             AddScreenshotButton(MicroblogButton, ToolBarButtonType.Share);
-            AddScreenshotButton(usv3jtte6Y, ToolBarButtonType.Light);
+            AddScreenshotButton(LightButton, ToolBarButtonType.Light);
             AddScreenshotButton(CloseButton, ToolBarButtonType.None);
             AddScreenshotButton(InfoButton, ToolBarButtonType.None);
             AddScreenshotButton(StatusButton, ToolBarButtonType.None);
@@ -124,7 +124,7 @@ namespace quameVik.Components
             AddToolButton(SaveButton, ToolBarButtonType.Save);
             AddToolButton(EditButton, ToolBarButtonType.Edit);
             AddToolButton(ShareButton, ToolBarButtonType.Share);
-            AddToolButton(gUP3AshmKW, ToolBarButtonType.Share);
+            AddToolButton(MicroblogShareButton, ToolBarButtonType.Share);
             AddToolButton(UploadButton, ToolBarButtonType.MainButton);
             foreach (tbToolBarButton text in new[] { InfoButton, StatusButton })
             {
@@ -326,8 +326,8 @@ namespace quameVik.Components
             Rectangle bounds = Centered(ViewArea, displayImage.Size, zoomFactor);
             bounds.Offset(panOffset);
             e.Graphics.DrawImage(displayImage, bounds);
-            DrawArrow(e.Graphics, previousArea, vph3Ntmov2);
-            DrawArrow(e.Graphics, nextArea, jx03R4SqlK);
+            DrawArrow(e.Graphics, previousArea, PrevArrowImage);
+            DrawArrow(e.Graphics, nextArea, NextArrowImage);
         }
 
         /// <summary>Shows the arrow of a side area while the mouse is in it and there is another picture.</summary>
@@ -359,7 +359,7 @@ namespace quameVik.Components
 
         private void UpdateCursor()
         {
-            Cursor = InSideArea(lastMousePosition) ? Cursors.Hand : CanDrag() ? (dragging ? TEf3eudrss : HandCursor) : Cursors.Default;
+            Cursor = InSideArea(lastMousePosition) ? Cursors.Hand : CanDrag() ? (dragging ? DraggingCursor : HandCursor) : Cursors.Default;
         }
 
         protected override void OnMouseDown(MouseEventArgs e)
@@ -442,21 +442,21 @@ namespace quameVik.Components
         private static int GetItemIndex(ListViewItem item) { return item.Index; }
         private static void EnsureItemVisible(ListViewItem item) { item.EnsureVisible(); }
 
-        // The obfuscated members: the bar whose background the form shows through, the thumbnail
+        // The small accessors: the bar whose background the form shows through, the thumbnail
         // list's selection kept visible while the tool buttons have the focus, the images and the
         // dragging cursor, and the share tag passed on as it is.
 
-        private static object DvNfNePoyhPO3hA0iiV(tbImageViewForm form) { return form.pnlTool; }
-        private static void apl(ListView view, bool value) { view.HideSelection = !value; }
-        private static object apt() { return My.Resources.Resources.hand_normal; }
-        private static object apu(object value) { return value; }
-        private static Image apv() { return My.Resources.Resources.view_save; }
-        private static object apw() { return My.Resources.Resources.view_zoom_out; }
-        private static object apx() { return My.Resources.Resources.view_prev; }
-        private static object ap4jt5zVT6Hgjkrnihj() { return My.Resources.Resources.view_next; }
-        private static object jQBBdRzdhne7pWbsjCu() { return My.Resources.Resources.view_rotate_left; }
-        private static object Z1d5jEzUNdqffNL57bq() { return My.Resources.Resources.view_original_size; }
-        private static object jHt6pMzcsvF6wany8f1() { return My.Resources.Resources.view_actual_size; }
-        private static object PSfYcizfgOGLgrsdtxI() { return My.Resources.Resources.view_tecent; }
+        private static object GetToolBar(tbImageViewForm form) { return form.pnlTool; }
+        private static void ShowSelectionAlways(ListView view, bool value) { view.HideSelection = !value; }
+        private static object GetHandCursorData() { return My.Resources.Resources.hand_normal; }
+        private static object PassTag(object value) { return value; }
+        private static Image GetSaveImage() { return My.Resources.Resources.view_save; }
+        private static object GetZoomOutImage() { return My.Resources.Resources.view_zoom_out; }
+        private static object GetPrevImage() { return My.Resources.Resources.view_prev; }
+        private static object GetNextImage() { return My.Resources.Resources.view_next; }
+        private static object GetRotateLeftImage() { return My.Resources.Resources.view_rotate_left; }
+        private static object GetOriginalSizeImage() { return My.Resources.Resources.view_original_size; }
+        private static object GetActualSizeImage() { return My.Resources.Resources.view_actual_size; }
+        private static object GetTencentImage() { return My.Resources.Resources.view_tecent; }
     }
 }

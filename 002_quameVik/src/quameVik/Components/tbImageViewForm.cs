@@ -19,8 +19,8 @@ namespace quameVik.Components
 			// The cursor is built from the raw resource bytes wrapped in a MemoryStream rather
 			// than loaded from a file.
 			HandCursor = new Cursor(new MemoryStream(quameVik.Components.My.Resources.Resources.hand_normal));
-			TEf3eudrss = new Cursor(new MemoryStream((byte[])apt()));
-			apl(lvwThumbnail, true);
+			DraggingCursor = new Cursor(new MemoryStream((byte[])GetHandCursorData()));
+			ShowSelectionAlways(lvwThumbnail, true);
 			lvwThumbnail.Columns.Clear();
 			// The thumbnail list gets three columns whose headers come from the string table.
 			lvwThumbnail.Cursor = Cursors.Hand;
@@ -39,7 +39,7 @@ namespace quameVik.Components
 				SaveMessage = string.Concat(Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(107356)), Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(107430)));
 				StatusFormat = string.Concat(Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(107472)), Language.GetString(ResourceStrings.StringTable.fPWJxQAdM(107514)));
 			}
-			((Control)DvNfNePoyhPO3hA0iiV(this)).BackColor = Color.Transparent;
+			((Control)GetToolBar(this)).BackColor = Color.Transparent;
 
 			// Buttons are only created and configured here. Placing them on a panel happens
 			// through AddToolButton or AddScreenshotButton, which apply the hidden-type filter.
@@ -58,7 +58,7 @@ namespace quameVik.Components
 			ShareSecondaryButton = new tbToolBarButton();
 			ShareSecondaryButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107576);
 			ShareSecondaryButton.tbBackgroundImageState = ImageState.ThreeState;
-			ShareSecondaryButton.tbBackgroundImage = (Image)jQBBdRzdhne7pWbsjCu();
+			ShareSecondaryButton.tbBackgroundImage = (Image)GetRotateLeftImage();
 			ShareSecondaryButton.Click += RotateLeft;
 
 			SinaShareButton = new tbToolBarButton();
@@ -81,16 +81,16 @@ namespace quameVik.Components
 			MicroblogButton.tbBackgroundImageState = ImageState.ThreeState;
 			MicroblogButton.tbBackgroundImage = (Image)Interaction.IIf(Folder.LangType == LanguageType.zh_CN, quameVik.Components.My.Resources.Resources.view_tecent, quameVik.Components.My.Resources.Resources.view_twitter);
 			// Same language split as the Sina/Facebook pair: Tecent for zh_CN, Twitter otherwise.
-			// The chosen value is passed through apu before being stored as the tag.
-			MicroblogButton.tbTag = apu(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ClientType.Tecent, ClientType.Twitter));
+			// The chosen value is passed through PassTag before being stored as the tag.
+			MicroblogButton.tbTag = PassTag(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ClientType.Tecent, ClientType.Twitter));
 			MicroblogButton.Click += RaiseImageSelected;
 
-			usv3jtte6Y = new tbToolBarButton();
-			usv3jtte6Y.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107674);
-			usv3jtte6Y.tbBackgroundImageState = ImageState.ThreeState;
-			usv3jtte6Y.tbBackgroundImage = quameVik.Components.My.Resources.Resources.view_light;
-			usv3jtte6Y.tbText = ResourceStrings.StringTable.fPWJxQAdM(107686);
-			usv3jtte6Y.Click += ToggleLightCheck;
+			LightButton = new tbToolBarButton();
+			LightButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107674);
+			LightButton.tbBackgroundImageState = ImageState.ThreeState;
+			LightButton.tbBackgroundImage = quameVik.Components.My.Resources.Resources.view_light;
+			LightButton.tbText = ResourceStrings.StringTable.fPWJxQAdM(107686);
+			LightButton.Click += ToggleLightCheck;
 
 			// InfoButton and StatusButton have no image or click handler. They are used as
 			// left-aligned text areas in the toolbar.
@@ -124,7 +124,7 @@ namespace quameVik.Components
 			OriginalSizeButton = new tbToolBarButton();
 			OriginalSizeButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107734);
 			OriginalSizeButton.tbBackgroundImageState = ImageState.ThreeState;
-			OriginalSizeButton.tbBackgroundImage = (Image)Z1d5jEzUNdqffNL57bq();
+			OriginalSizeButton.tbBackgroundImage = (Image)GetOriginalSizeImage();
 			OriginalSizeButton.Click += HandleLoadClick;
 
 			RotateLeftButton = new tbToolBarButton();
@@ -136,7 +136,7 @@ namespace quameVik.Components
 			SaveButton = new tbToolBarButton();
 			SaveButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107758);
 			SaveButton.tbBackgroundImageState = ImageState.ThreeState;
-			SaveButton.tbBackgroundImage = apv();
+			SaveButton.tbBackgroundImage = GetSaveImage();
 			SaveButton.Click += HandleSaveCopyClick;
 
 			SuitSizeButton = new tbToolBarButton();
@@ -148,7 +148,7 @@ namespace quameVik.Components
 			ActualSizeButton = new tbToolBarButton();
 			ActualSizeButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107778);
 			ActualSizeButton.tbBackgroundImageState = ImageState.ThreeState;
-			ActualSizeButton.tbBackgroundImage = (Image)jHt6pMzcsvF6wany8f1();
+			ActualSizeButton.tbBackgroundImage = (Image)GetActualSizeImage();
 			ActualSizeButton.Click += (a, b) => SetZoom(1f);
 
 			EditButton = new tbToolBarButton();
@@ -166,24 +166,24 @@ namespace quameVik.Components
 			ZoomOutButton = new tbToolBarButton();
 			ZoomOutButton.tbToolTip = ResourceStrings.StringTable.fPWJxQAdM(107806);
 			ZoomOutButton.tbBackgroundImageState = ImageState.ThreeState;
-			ZoomOutButton.tbBackgroundImage = (Image)apw();
+			ZoomOutButton.tbBackgroundImage = (Image)GetZoomOutImage();
 			ZoomOutButton.Click += HandleZoomOutClick;
 
 			ShareButton = new tbToolBarButton();
 			ShareButton.tbToolTip = Conversions.ToString(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ResourceStrings.StringTable.fPWJxQAdM(107814), ResourceStrings.StringTable.fPWJxQAdM(107832)));
 			ShareButton.tbBackgroundImageState = ImageState.ThreeState;
 			ShareButton.tbBackgroundImage = (Image)Interaction.IIf(Folder.LangType == LanguageType.zh_CN, quameVik.Components.My.Resources.Resources.view_sina, quameVik.Components.My.Resources.Resources.view_facebook);
-			// This button repeats the Sina/Facebook choice, but the tag goes through apu, unlike
+			// This button repeats the Sina/Facebook choice, but the tag goes through PassTag, unlike
 			// SinaShareButton whose tag is stored directly.
-			ShareButton.tbTag = apu(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ClientType.Sina, ClientType.Facebook));
+			ShareButton.tbTag = PassTag(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ClientType.Sina, ClientType.Facebook));
 			ShareButton.Click += RaiseImageSelected;
 
-			gUP3AshmKW = new tbToolBarButton();
-			gUP3AshmKW.tbToolTip = Conversions.ToString(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ResourceStrings.StringTable.fPWJxQAdM(107858), ResourceStrings.StringTable.fPWJxQAdM(107876)));
-			gUP3AshmKW.tbBackgroundImageState = ImageState.ThreeState;
-			gUP3AshmKW.tbBackgroundImage = (Image)Interaction.IIf(Folder.LangType == LanguageType.zh_CN, PSfYcizfgOGLgrsdtxI(), quameVik.Components.My.Resources.Resources.view_twitter);
-			gUP3AshmKW.tbTag = apu(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ClientType.Tecent, ClientType.Twitter));
-			gUP3AshmKW.Click += RaiseImageSelected;
+			MicroblogShareButton = new tbToolBarButton();
+			MicroblogShareButton.tbToolTip = Conversions.ToString(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ResourceStrings.StringTable.fPWJxQAdM(107858), ResourceStrings.StringTable.fPWJxQAdM(107876)));
+			MicroblogShareButton.tbBackgroundImageState = ImageState.ThreeState;
+			MicroblogShareButton.tbBackgroundImage = (Image)Interaction.IIf(Folder.LangType == LanguageType.zh_CN, GetTencentImage(), quameVik.Components.My.Resources.Resources.view_twitter);
+			MicroblogShareButton.tbTag = PassTag(Interaction.IIf(Folder.LangType == LanguageType.zh_CN, ClientType.Tecent, ClientType.Twitter));
+			MicroblogShareButton.Click += RaiseImageSelected;
 
 			UploadButton = new tbToolBarButton();
 			UploadButton.tbBackgroundImageState = ImageState.ThreeState;
@@ -215,8 +215,8 @@ namespace quameVik.Components
 					break;
 			}
 
-			vph3Ntmov2 = (Image)apx();
-			jx03R4SqlK = (Image)ap4jt5zVT6Hgjkrnihj();
+			PrevArrowImage = (Image)GetPrevImage();
+			NextArrowImage = (Image)GetNextImage();
 		}
 
 		private void AddToolButton(tbToolBarButton Button, ToolBarButtonType ButtonType)

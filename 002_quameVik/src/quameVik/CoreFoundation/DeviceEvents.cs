@@ -105,10 +105,9 @@ namespace quameVik.CoreFoundation
         private long transferredSize;
         private long completedSize;
 
-        public void SdKwuExCo(string type) { BackupType = type; }
-        public void aX2hBntK8(long size) { totalSize = size; }
-        public long ZEdWPJqfn() { return totalSize; }
-        public double XlOKg8biE() { return DeviceProgress; }
+        public void SetBackupType(string type) { BackupType = type; }
+        public void SetTotalSize(long size) { totalSize = size; }
+        public double GetDeviceProgress() { return DeviceProgress; }
         public long GetTotalSize() { return totalSize; }
         public void SetTransferredSize(long size) { transferredSize = size; }
         public long GetTransferredSize() { return transferredSize; }

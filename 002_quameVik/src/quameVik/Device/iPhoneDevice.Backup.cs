@@ -17,7 +17,7 @@ namespace quameVik.Device
 			try
 			{
 				progressArgs = new BackupRestoreEventArgs();
-				progressArgs.SdKwuExCo(backupType.ToString());
+				progressArgs.SetBackupType(backupType.ToString());
 				Dictionary<object, object> dictionary = new Dictionary<object, object>();
 				dictionary.Add(ResourceStrings.StringTable.fPWJxQAdM(416910), backupType.ToString());
 				dictionary.Add(ResourceStrings.StringTable.fPWJxQAdM(416936), appPath);
@@ -51,7 +51,7 @@ namespace quameVik.Device
 							// level of backupPath (subfolders are not counted) into the running
 							// total. The checked addition throws on overflow instead of wrapping,
 							// and that also ends the operation as a failure.
-							progressArgs.aX2hBntK8(checked(progressArgs.ZEdWPJqfn() + GetFileLength(fileInfo)));
+							progressArgs.SetTotalSize(checked(progressArgs.GetTotalSize() + GetFileLength(fileInfo)));
 						}
 					}
 					// The loop runs until the device sends one of the two closing message names,
@@ -107,7 +107,7 @@ namespace quameVik.Device
 								{
 									totalSize = Conversions.ToDouble(LateIndexGetValue(array, new object[] { 3 }, null));
 								}
-								if (totalSize > progressArgs.XlOKg8biE())
+								if (totalSize > progressArgs.GetDeviceProgress())
 								{
 									SetEventProgress(progressArgs, totalSize);
 								}
@@ -192,8 +192,8 @@ namespace quameVik.Device
 							case BackupType.Unback:
 								break;
 							default:
-								SetEventTotal(progressArgs, progressArgs.XlOKg8biE());
-								progressArgs.Progress = progressArgs.XlOKg8biE();
+								SetEventTotal(progressArgs, progressArgs.GetDeviceProgress());
+								progressArgs.Progress = progressArgs.GetDeviceProgress();
 								break;
 						}
 						CallRegisterBackupRestoreHandler(this, handler);
@@ -210,7 +210,7 @@ namespace quameVik.Device
 			// This is reached on success, failure and exceptions alike, so the handler always sees
 			// Completed set once the operation ends.
 			progressArgs.Completed = true;
-			bD831tfLab(handler);
+			ReportBackupRestoreProgress(handler);
 			return result;
 		}
 
@@ -300,14 +300,14 @@ namespace quameVik.Device
 				// The steps run in order: open the service, read its first message, then make the
 				// second exchange, then check the device flag. A null at any step skips the rest
 				// and returns false.
-				if (pV8afqfVI(ResourceStrings.StringTable.fPWJxQAdM(418060), ref handle, false))
+				if (StartSessionService(ResourceStrings.StringTable.fPWJxQAdM(418060), ref handle, false))
 				{
 					try
 					{
 						response = RuntimeHelpers.GetObjectValue(receive_message(handle));
 						if (response != null)
 						{
-							response = RuntimeHelpers.GetObjectValue(ylc8o0G6x(handle, 0));
+							response = RuntimeHelpers.GetObjectValue(ExchangeVersion(handle, 0));
 							if (response != null)
 							{
 								if (CheckDeviceFlag(this, handle))

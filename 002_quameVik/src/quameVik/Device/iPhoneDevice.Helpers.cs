@@ -33,7 +33,7 @@ namespace quameVik.Device
         // Backup progress.
         private static void CallRegisterBackupRestoreHandler(iPhoneDevice device, BackupRestoreHandler handler) { device.OnBackupRestoreProgress(handler); }
         private void InvokeBackupRestoreHandler(BackupRestoreHandler handler) { OnBackupRestoreProgress(handler); }
-        private void bD831tfLab(BackupRestoreHandler handler) { OnBackupRestoreProgress(handler); }
+        private void ReportBackupRestoreProgress(BackupRestoreHandler handler) { OnBackupRestoreProgress(handler); }
         private void OnBackupRestoreProgress(BackupRestoreHandler handler) { if (handler != null) handler(this, progressArgs); }
         private static void SetBackupRestoreProgress(BackupRestoreEventArgs args, double progress) { args.Progress = progress; }
         private static void SetEventProgress(BackupRestoreEventArgs args, double progress) { args.DeviceProgress = progress; }

@@ -147,8 +147,8 @@ namespace quameVik.Device
             return result == 0;
         }
 
-        /// <summary>Starts a device service in a session; pV8afqfVI is the backup's name for it.</summary>
-        private bool pV8afqfVI(string service, ref int socket, bool keepSession)
+        /// <summary>Starts a device service in a session. It keeps the session open when asked to.</summary>
+        private bool StartSessionService(string service, ref int socket, bool keepSession)
         {
             if (MobileDeviceNative.AMDeviceConnect(ConnectionHandle) != 0 || MobileDeviceNative.AMDeviceStartSession(ConnectionHandle) != 0)
             {
@@ -459,7 +459,7 @@ namespace quameVik.Device
                 return afc;
             }
             int socket = 0;
-            if (!pV8afqfVI("com.apple.mobile.house_arrest", ref socket, false))
+            if (!StartSessionService("com.apple.mobile.house_arrest", ref socket, false))
             {
                 return IntPtr.Zero;
             }
@@ -496,7 +496,7 @@ namespace quameVik.Device
         }
 
         /// <summary>Answers the service's version exchange and returns its next message.</summary>
-        private object ylc8o0G6x(int socket, int version)
+        private object ExchangeVersion(int socket, int version)
         {
             return send_message_managed(socket, new object[] { version }) ? receive_message(socket) : null;
         }
