@@ -37,9 +37,9 @@ namespace Entries
 {
     partial struct ResourceEntry
     {
-        public void bdd(Stream stream) { this = BinaryLayout.StructStream.Read<ResourceEntry>(stream); }
+        public void Read(Stream stream) { this = BinaryLayout.StructStream.Read<ResourceEntry>(stream); }
 
-        public void BJlJ81IHQ(Stream stream) { BinaryLayout.StructStream.Write(stream, this); }
+        public void Write(Stream stream) { BinaryLayout.StructStream.Write(stream, this); }
     }
 }
 
@@ -47,9 +47,9 @@ namespace Items
 {
     partial struct ResourceItem
     {
-        public void CkH3F4TB7(Stream stream) { this = BinaryLayout.StructStream.Read<ResourceItem>(stream); }
+        public void Read(Stream stream) { this = BinaryLayout.StructStream.Read<ResourceItem>(stream); }
 
-        public void EsGJtfpaE(Stream stream) { BinaryLayout.StructStream.Write(stream, this); }
+        public void Write(Stream stream) { BinaryLayout.StructStream.Write(stream, this); }
     }
 }
 
@@ -57,7 +57,7 @@ namespace Records2
 {
     partial struct ResourceRecord
     {
-        public void bdr(Stream stream) { this = BinaryLayout.StructStream.Read<ResourceRecord>(stream); }
+        public void Read(Stream stream) { this = BinaryLayout.StructStream.Read<ResourceRecord>(stream); }
     }
 }
 
@@ -65,7 +65,7 @@ namespace Headers
 {
     partial struct RecordHeader
     {
-        public void bdh(Stream stream) { this = BinaryLayout.StructStream.Read<RecordHeader>(stream); }
+        public void Read(Stream stream) { this = BinaryLayout.StructStream.Read<RecordHeader>(stream); }
     }
 }
 

@@ -25,7 +25,7 @@ namespace Entries
 		{
 			// Fields start at zero so that the struct is fully assigned before the read fills it.
 			this = default(ResourceEntry);
-			bdd(stream);
+			Read(stream);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining), SpecialName]

@@ -65,7 +65,7 @@ namespace Groups
 			// elements or indexing throws.
 			for (int index = 0; index < ItemCount; index++)
 			{
-				Items[index].EsGJtfpaE(stream);
+				Items[index].Write(stream);
 			}
 		}
 

@@ -26,7 +26,7 @@ namespace Headers
 		{
 			// Fields start at zero so the struct is fully assigned before the stream fills it.
 			this = default(RecordHeader);
-			bdh(stream);
+			Read(stream);
 		}
 
 		[MethodImpl(MethodImplOptions.NoInlining), SpecialName]

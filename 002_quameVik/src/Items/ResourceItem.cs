@@ -27,7 +27,7 @@ namespace Items
 		{
 			// Fields start at zero so that the struct is fully assigned before the read fills it.
 			this = default(ResourceItem);
-			CkH3F4TB7(stream);
+			Read(stream);
 		}
 
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]

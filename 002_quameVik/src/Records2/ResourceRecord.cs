@@ -29,7 +29,7 @@ namespace Records2
 		{
 			// Fields start at zero so the struct is fully assigned before the stream fills it.
 			this = default(ResourceRecord);
-			bdr(stream);
+			Read(stream);
 		}
 
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]

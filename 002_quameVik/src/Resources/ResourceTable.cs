@@ -47,7 +47,7 @@ namespace Resources
 			Entries = new global::Entries.ResourceEntry[Count];
 			for (int index = 0; index < Entries.Length; index++)
 			{
-				Entries[index].bdd(stream);
+				Entries[index].Read(stream);
 			}
 		}
 
@@ -66,7 +66,7 @@ namespace Resources
 			// the output to read back.
 			foreach (global::Entries.ResourceEntry entry in Entries)
 			{
-				entry.BJlJ81IHQ(stream);
+				entry.Write(stream);
 			}
 		}
 
