@@ -106,7 +106,6 @@ namespace quameVik.PkgInstaller
         internal static bool FileExists(object path) { return File.Exists((string)path); }
         internal static object LoadPngImage(object path) { return iPhonePNG.ImageFromFile((string)path); }
         internal static object GetThumbnail(Image image, Size size) { return Utility.GetThumbnail(image, size); }
-        internal static void DisposeImage(Image image) { image.Dispose(); }
         internal static void OpenExplorerPath(string path) { Common.OpenExplorer(path); }
         internal static object GetInstallFailedUrl() { return WebUrl.PageHelp; }
         internal static object GetInstallWaitingText() { return My.Resources.Resources.PkgInstall_InstallWaiting; }

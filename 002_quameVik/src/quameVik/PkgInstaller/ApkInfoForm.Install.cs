@@ -122,11 +122,9 @@ namespace quameVik.PkgInstaller
 				return IconImg08_Resized;
 			}
 
-			bool UsesDefaultIcon = false;
 			Image IconImg08 = (Image)GetITunesArtwork(oneIPAInfo);
 			if (IconImg08 == null)
 			{
-				UsesDefaultIcon = true;
 				IconImg08 = (Image)GetNoAppIcon();
 			}
 			if (IconImg08 == null)
@@ -136,10 +134,7 @@ namespace quameVik.PkgInstaller
 
 			IconImg08_Resized = (Image)GetThumbnail(IconImg08, new Size(75, 75));
 			SetAppIconOriginal(oneIPAInfo, IconImg08_Resized);
-			if (!UsesDefaultIcon && !ReferenceEquals(IconImg08, this.pic_iconLarge.Image))
-			{
-				DisposeImage(IconImg08);
-			}
+			// The artwork stays, for the detail panel draws it.
 			return IconImg08_Resized;
 		}
 
