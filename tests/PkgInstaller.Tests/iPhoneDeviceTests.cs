@@ -45,6 +45,11 @@ public class iPhoneDeviceTests : IDisposable
             Assert.True(File.Exists(Path.Combine(app, "Demo.ipa")));
             Assert.True(File.Exists(Path.Combine(app, "iTunesArtwork")));
             Assert.True(File.Exists(Path.Combine(app, "Icon.png")));
+
+            // Icons named in a CFBundleIcons dictionary, the usual form, are found too.
+            File.Delete(Path.Combine(app, "Icon.png"));
+            Assert.True(device.InstallApplication(BuildPackage(NewFolder(), false, true), null, null, null, null, true));
+            Assert.True(File.Exists(Path.Combine(app, "Icon.png")));
         }
         finally
         {
@@ -137,7 +142,7 @@ public class iPhoneDeviceTests : IDisposable
     /// An .ipa of the app com.example.demo: Payload/Demo.app with Info.plist and Icon.png, and
     /// iTunesMetadata.plist and iTunesArtwork at the top.
     /// </summary>
-    internal static string BuildPackage(string folder, bool binaryInfoPlist)
+    internal static string BuildPackage(string folder, bool binaryInfoPlist, bool iconsInDictionary = false)
     {
         NSDictionary info = new NSDictionary();
         info.Add("CFBundleIdentifier", "com.example.demo");
@@ -150,7 +155,10 @@ public class iPhoneDeviceTests : IDisposable
         metadata.Add("artistName", "Example Ltd");
         metadata.Add("genreId", 6014);
         metadata.Add("appleId", "buyer@example.com");
-        metadata.Add("CFBundleIconFiles", new NSArray(new NSString("Icon.png")));
+        if (iconsInDictionary)
+            metadata.Add("CFBundleIcons", new NSDictionary { { "CFBundlePrimaryIcon", new NSDictionary { { "CFBundleIconFiles", new NSArray(new NSString("Icon.png")) } } } });
+        else
+            metadata.Add("CFBundleIconFiles", new NSArray(new NSString("Icon.png")));
         string path = Path.Combine(folder, "Demo.ipa");
         using (ZipOutputStream zip = new ZipOutputStream(File.Create(path)))
         {

@@ -35,10 +35,14 @@ namespace quameVik.Device
 			{
 				// The keys are tried in priority order, and only the first one present is used.
 				// For example, when both CFBundleIcons and CFBundleIconFiles exist, only
-				// CFBundleIcons is read, and it is read as a single string.
+				// CFBundleIcons is read: the icon files of its primary icon.
 				if (dictionary.ContainsKey("CFBundleIcons"))
 				{
-					lhicon.Add(Conversions.ToString(dictionary["CFBundleIcons"]));
+					Dictionary<object, object> primaryIcon = (Dictionary<object, object>)((Dictionary<object, object>)dictionary["CFBundleIcons"])["CFBundlePrimaryIcon"];
+					foreach (object obj in (object[])primaryIcon["CFBundleIconFiles"])
+					{
+						lhicon.Add(Conversions.ToString(obj));
+					}
 				}
 				else if (dictionary.ContainsKey("CFBundleIconFiles"))
 				{
