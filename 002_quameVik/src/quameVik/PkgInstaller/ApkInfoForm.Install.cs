@@ -177,7 +177,7 @@ namespace quameVik.PkgInstaller
 
 		private void StartInstallThread()
 		{
-			if (this.installThread != null && GetThreadState(this.installThread) != ThreadState.Stopped)
+			if (this.installThread != null && (GetThreadState(this.installThread) & ThreadState.Stopped) != ThreadState.Stopped)
 			{
 				return;
 			}
@@ -257,7 +257,7 @@ namespace quameVik.PkgInstaller
 			{
 				this.pendingRows.Enqueue(row);
 			}
-			if (this.rowThread != null && this.rowThread.ThreadState != ThreadState.Stopped)
+			if (this.rowThread != null && (this.rowThread.ThreadState & ThreadState.Stopped) != ThreadState.Stopped)
 			{
 				return;
 			}

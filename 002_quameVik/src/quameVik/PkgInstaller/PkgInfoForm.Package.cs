@@ -366,7 +366,7 @@ namespace quameVik.PkgInstaller
                 ThreadStart job = new ThreadStart(RunInstallQueue);
                 workerThread = new Thread(job);
             }
-            else if (workerThread.ThreadState == ThreadState.Stopped)
+            else if ((workerThread.ThreadState & ThreadState.Stopped) == ThreadState.Stopped)
             {
                 ThreadStart job = new ThreadStart(RunInstallQueue);
                 workerThread = new Thread(job);
