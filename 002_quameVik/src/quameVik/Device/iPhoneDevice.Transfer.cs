@@ -397,6 +397,8 @@ namespace quameVik.Device
                 // Dictionary.Add throws on a duplicate path; the catch below logs it and the
                 // method returns false.
                 dic_FailList.Add(str_Path, ret);
+                // The device has its error for this file, so the next file can follow.
+                return true;
             }
             catch (Exception ex)
             {
@@ -405,8 +407,8 @@ namespace quameVik.Device
                 ProjectData.ClearProjectError();
             }
 
-            // False also covers exceptions, so SendFiles stops at the first file that fails or is
-            // missing.
+            // False also covers exceptions, so SendFiles stops at the first file that fails; a
+            // missing file is recorded above and does not stop it.
             return int_Taken == 0;
         }
 
