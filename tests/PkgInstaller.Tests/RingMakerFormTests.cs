@@ -47,6 +47,8 @@ public class RingMakerFormTests : IDisposable
                 Func<int, int> x = time => panel.Padding.Left + time * (panel.Width - panel.Padding.Horizontal) / panel.MusicLength;
                 Drag(panel, x(0), x(2000));
                 Drag(panel, x(panel.MusicLength), x(5500));
+                // A save that fails (its folder is gone) does not take the next one with it.
+                form.GetType().GetMethod("ExportRingtone", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(form, new object[] { Path.Combine(folder, "gone", "tone") });
                 Click(form, "browseButton");
             }
             Assert.InRange(Seconds(Path.Combine(phone, "iTunes_Control", "Ringtones", "tone")), 3.4, 3.6);

@@ -283,6 +283,14 @@ namespace quameVik.AppUnion
 			}
 			catch
 			{
+				// A failed retry ends like an interrupted one: the user's paths go back on the
+				// task, the stored copies are emptied and the failure is shown.
+				this.IsConverting = false;
+				this.ConvertTask.InputFile = this.inputFilePath;
+				this.ConvertTask.OutputFile = this.outputFilePath;
+				this.inputFilePath = string.Empty;
+				this.outputFilePath = string.Empty;
+				this.BaseTips(false, this.Language.GetString(ResourceStrings.StringTable.GetString((ushort)63042)));
 			}
 		}
 
