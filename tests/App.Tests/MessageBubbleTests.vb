@@ -15,6 +15,10 @@ Public Class MessageBubbleTests
             Assert.Contains("<b>Alice</b>", bubble.lblSenders.Text)
             Assert.NotNull(bubble.ctrlSender.BackgroundImage)
         End Using
+        ' A bubble made from a contact and a text shows that text.
+        Using bubble As New MessageBubble(New quameVik.ContactSelectInfo(), "Hi Bob")
+            Assert.Equal("Hi Bob", bubble.rtxtMessage.Text)
+        End Using
     End Sub
 
     <Fact>

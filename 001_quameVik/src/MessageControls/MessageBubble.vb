@@ -22,13 +22,14 @@ Partial Friend Class MessageBubble
     End Sub
 
     ''' <summary>
-    ''' Only the contact info is stored. No message is loaded, so none of the handlers wired in
-    ''' LoadMessage are attached.
+    ''' The contact info is stored and the text shown. No message is loaded, so none of the
+    ''' handlers wired in LoadMessage are attached.
     ''' </summary>
     Public Sub New(ByVal info As quameVik.ContactSelectInfo, ByVal text As String, Optional ByVal flag As Boolean = False)
         MyBase.New()
         Me.InitializeComponent()
         Me.CSI = info
+        Me.rtxtMessage.Text = text
     End Sub
 
     Private Sub LoadMessage(ByVal message As quameVik.CoreFoundation.DataModels.Message)
