@@ -219,16 +219,14 @@ namespace ChunkModels
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
             set
             {
+                // A value that already has the prefix is stored unchanged; any other gets it added.
+                // Either way byteLength and the padding are recomputed from the stored text.
                 if (value.StartsWith(StringTable.fPWJxQAdM(521334)))
                 {
-                    text = value;
+                    PrepareText(value);
                     return;
                 }
-                // A value without the prefix gets it added, and byteLength is recomputed from the
-                // prefixed text. A value that already has it is stored unchanged and byteLength
-                // keeps its old value. Padding is not recomputed in either case.
-                text = StringTable.fPWJxQAdM(521340) + value;
-                byteLength = ActiveEncoding.GetBytes(text).Length;
+                PrepareText(StringTable.fPWJxQAdM(521340) + value);
             }
         }
         
@@ -283,12 +281,12 @@ namespace ChunkModels
             [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
             get
             {
-                // UTF16 maps to the little-endian Unicode encoding and ISO88591 maps to ASCII,
-                // which turns non-ASCII characters into '?'. Any other value falls back to UTF8.
+                // UTF16 maps to the little-endian Unicode encoding and ISO88591 to Latin-1 (code
+                // page 28591). Any other value falls back to UTF8.
                 if (textEncoding == TextEncoding.UTF16)
                     return System.Text.Encoding.Unicode;
                 if (textEncoding == TextEncoding.ISO88591)
-                    return System.Text.Encoding.ASCII;
+                    return System.Text.Encoding.GetEncoding(28591);
                 return System.Text.Encoding.UTF8;
             }
         }
