@@ -11,6 +11,11 @@ namespace DatabaseElements2 {
 		private ImageAlbumList albumList;
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
+		internal AlbumArtworkElement(PodHeaderElement header) {
+			this.header = header;
+		}
+
+		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal override void Read(IPod a, BinaryReader b) {
 			// The base read runs first, so the stream sits past this section's own data before the
 			// album list is parsed from it.

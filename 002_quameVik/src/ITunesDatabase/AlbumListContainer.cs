@@ -10,6 +10,11 @@ namespace ITunesDatabase
         DataChunk mDataChunk;
         AlbumList mAlbumList;
 
+        internal AlbumListContainer(DataChunk dataChunk)
+        {
+            mDataChunk = dataChunk;
+        }
+
         internal override void Read(IPod ipod, BinaryReader reader)
         {
             base.Read(ipod, reader);

@@ -16,6 +16,12 @@ namespace ITunesDbArtists
 		private SharePodLib.Parsers.iTunesDB.ArtistList artistList;
 
 		[MethodImpl(MethodImplOptions.NoInlining)]
+		internal ArtistListElement(HvxhROD3Jg8S6eefb2R.DataChunk dataChunk)
+		{
+			this.dataChunk = dataChunk;
+		}
+
+		[MethodImpl(MethodImplOptions.NoInlining)]
 		internal override void Read(SharePodLib.IPod iPod, System.IO.BinaryReader reader)
 
 		{

@@ -16,6 +16,12 @@ internal class PlaylistContainer : BaseDatabaseElement
 	private PlaylistList playlists;
 
 	[MethodImpl(MethodImplOptions.NoInlining)]
+	internal PlaylistContainer(r.du header)
+	{
+		this.header = header;
+	}
+
+	[MethodImpl(MethodImplOptions.NoInlining)]
 	internal override void Read(IPod pod, BinaryReader fh)
 	{
 		// Base read runs first, so the list is read from where it leaves the reader.

@@ -8,6 +8,11 @@ namespace PlaylistElements
         private d939SfHfCMy7Pn67AJu.HeaderSection header;
         private SharePodLib.Parsers.iTunesDB.PlaylistList playItems = null;
 
+        internal PlaylistContainer(d939SfHfCMy7Pn67AJu.HeaderSection header)
+        {
+            this.header = header;
+        }
+
         internal override void Read(SharePodLib.IPod pod, BinaryReader file)
         {
             // The base header is read first so the stream sits at the start of the playlist list.

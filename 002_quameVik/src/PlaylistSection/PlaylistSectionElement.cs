@@ -9,6 +9,13 @@ namespace PlaylistSection
     {
         private HvxhROD3Jg8S6eefb2R.DataChunk _chunk;
         private PlaylistList _playlists;
+
+        [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+        internal PlaylistSectionElement(HvxhROD3Jg8S6eefb2R.DataChunk chunk)
+        {
+            _chunk = chunk;
+        }
+
         [System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
         internal override void Read(IPod pod, BinaryReader reader)
         {

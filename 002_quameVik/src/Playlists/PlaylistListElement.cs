@@ -9,6 +9,11 @@ namespace Playlists
         HvxhROD3Jg8S6eefb2R.DataChunk dataChunk;
         SharePodLib.Parsers.iTunesDB.PlaylistList playlistList;
 
+        internal PlaylistListElement(HvxhROD3Jg8S6eefb2R.DataChunk dataChunk)
+        {
+            this.dataChunk = dataChunk;
+        }
+
         internal override void Read(SharePodLib.IPod ipod, System.IO.BinaryReader reader)
         {
             // Base header is read before the playlist list so the reader sits at the list's start.

@@ -11,6 +11,11 @@ internal class TrailingDataElement : BaseDatabaseElement
 
     private byte[] trailingData;
 
+    internal TrailingDataElement(RecordBuffer recordBuffer)
+    {
+        this.recordBuffer = recordBuffer;
+    }
+
     internal override void Read(IPod pod, BinaryReader br)
     {
         base.Read(pod, br);

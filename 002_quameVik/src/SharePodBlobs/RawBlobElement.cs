@@ -8,6 +8,11 @@ namespace SharePodBlobs
         private DataChunk chunk;
         private byte[] payload;
 
+        internal RawBlobElement(DataChunk chunk)
+        {
+            this.chunk = chunk;
+        }
+
         internal override void Read(SharePodLib.IPod ipod, System.IO.BinaryReader reader)
         {
             base.Read(ipod, reader);

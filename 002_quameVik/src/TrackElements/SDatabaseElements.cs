@@ -33,6 +33,11 @@ namespace PlaylistElements {
     class PlaylistListElement : SharePodLib.Parsers.BaseDatabaseElement {
         private HvxhROD3Jg8S6eefb2R.DataChunk _headerChunk;
         private SharePodLib.Parsers.iTunesDB.PlaylistList _playlists;
+
+        internal PlaylistListElement(HvxhROD3Jg8S6eefb2R.DataChunk headerChunk) {
+            _headerChunk = headerChunk;
+        }
+
         internal override void Read(SharePodLib.IPod iPod, System.IO.BinaryReader reader) {
             base.Read(iPod, reader);
             this._playlists = new SharePodLib.Parsers.iTunesDB.PlaylistList();

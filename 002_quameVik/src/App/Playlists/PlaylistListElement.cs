@@ -14,6 +14,11 @@ namespace App.Playlists {
 	class PlaylistListElement : BaseDatabaseElement {
 		DataChunk header;
 		PlaylistList playlistList;
+
+		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+		internal PlaylistListElement(DataChunk header) {
+			this.header = header;
+		}
 		
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
 		internal override void Read(IPod ipod,  BinaryReader reader)

@@ -10,6 +10,11 @@ namespace App.Tracks {
 	class TrackListElement : BaseDatabaseElement {
 		DataChunk header;
 		TrackList trackList;
+
+		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+		internal TrackListElement(DataChunk header) {
+			this.header = header;
+		}
 		
 		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
 		internal override void Read(IPod ipod, BinaryReader reader)

@@ -18,6 +18,12 @@ namespace PodSync.Containers
         private ArtworkIndex items;
 
         [MethodImpl(MethodImplOptions.NoInlining)]
+        internal ContainerElement(PodHeaderElement header)
+        {
+            this.header = header;
+        }
+
+        [MethodImpl(MethodImplOptions.NoInlining)]
         internal override void Read(IPod ipod, BinaryReader reader)
         {
             // The base header is read first so the reader sits at the start of the artwork index.

@@ -7,6 +7,11 @@ namespace SharePodLib.Payloads
     private DatabaseElements3.PodHeaderElement header;
     private byte[] data;
 
+    internal PayloadElement(DatabaseElements3.PodHeaderElement header)
+    {
+      this.header = header;
+    }
+
     /// <summary>
     /// Payload length is section size minus header size, e.g. section 120 and header 24 give 96
     /// bytes.

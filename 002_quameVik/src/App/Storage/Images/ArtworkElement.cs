@@ -13,6 +13,12 @@ namespace App.Storage.Images
 		private PodHeaderElement header;
 		
 		private ImageList imageList;
+
+		[System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)]
+		internal ArtworkElement(PodHeaderElement header)
+		{
+			this.header = header;
+		}
 		
 		internal override void Read(IPod iPod, BinaryReader file)
 		{
