@@ -354,10 +354,9 @@ namespace quameVik.Device
 			}
 			catch (Exception ex)
 			{
-				// An exception here leaves the flag unchanged, so a transfer that throws before
-				// any copy fails still returns true.
 				ProjectData.SetProjectError(ex);
 				Exception ex2 = ex;
+				flag = false;
 				ProjectData.ClearProjectError();
 			}
 			return flag;
