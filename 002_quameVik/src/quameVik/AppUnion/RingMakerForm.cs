@@ -226,17 +226,19 @@ namespace quameVik.AppUnion
 			this.SetControlsBusy(false, string.Empty);
 			if (File.Exists(this.ConvertTask.OutputFile))
 			{
+				bool moved = true;
 				// An empty stored path means no destination was remembered, so the output stays
 				// where it is.
 				if (this.outputFilePath != string.Empty)
 				{
 					try
 					{
-						// A failed move is ignored and the completion tip is still shown.
 						File.Move(this.ConvertTask.OutputFile, this.outputFilePath);
 					}
 					catch
 					{
+						// The output stays in the temporary file, so the failure tip is shown.
+						moved = false;
 					}
 					// The user's paths go back on the task, and the stored copies are emptied for
 					// the next run.
@@ -245,7 +247,7 @@ namespace quameVik.AppUnion
 					this.inputFilePath = string.Empty;
 					this.outputFilePath = string.Empty;
 				}
-				this.isConverted = File.Exists(this.ConvertTask.OutputFile);
+				this.isConverted = moved && File.Exists(this.ConvertTask.OutputFile);
 				this.BaseTips(this.isConverted, this.Language.GetString(ResourceStrings.StringTable.GetString((ushort)62952)));
 				return;
 			}
